@@ -1,0 +1,18 @@
+namespace FirstArticleDataLoader {
+    using System.Xml.Serialization;
+
+    [System.SerializableAttribute()]
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.7.2612.0")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://schemas.net-inspect.com/2014/05/01/public")]
+    public enum ApprovalVerificationEnumType {
+        
+        /// <remarks/>
+        NotApplicable,
+        
+        /// <remarks/>
+        Yes,
+        
+        /// <remarks/>
+        No,
+    }
+}

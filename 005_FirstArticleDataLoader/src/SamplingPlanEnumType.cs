@@ -1,0 +1,55 @@
+namespace FirstArticleDataLoader {
+    using System.Xml.Serialization;
+
+    [System.SerializableAttribute()]
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.7.2612.0")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://schemas.net-inspect.com/2014/05/01/public")]
+    [System.Xml.Serialization.XmlRootAttribute(Namespace="http://schemas.net-inspect.com/2014/05/01/public", IsNullable=false)]
+    public enum SamplingPlanEnumType {
+        
+        /// <remarks/>
+        Spc,
+        
+        /// <remarks/>
+        SampleAt100,
+        
+        /// <remarks/>
+        SampleAt99,
+        
+        /// <remarks/>
+        SampleAt97,
+        
+        /// <remarks/>
+        SampleAt95,
+        
+        /// <remarks/>
+        SampleAt92,
+        
+        /// <remarks/>
+        SampleAt90,
+        
+        /// <remarks/>
+        FirstAndLast,
+        
+        /// <remarks/>
+        FirstOnly,
+        
+        /// <remarks/>
+        InterRun,
+        
+        /// <remarks/>
+        SinglePartInEntry,
+        
+        /// <remarks/>
+        DipCritical,
+        
+        /// <remarks/>
+        DipNonliniear,
+        
+        /// <remarks/>
+        DipMajor,
+        
+        /// <remarks/>
+        DipMinor,
+    }
+}

@@ -1,0 +1,6 @@
+namespace pdftron.PDF
+{
+    public sealed class CADModule
+    {
+    }
+}

@@ -1,0 +1,5 @@
+using pdftron.SDF;
+
+namespace pdftron.PDF
+{
+}

@@ -1,0 +1,6 @@
+using pdftron.SDF;
+using pdftron.Common;
+
+namespace pdftron.PDF
+{
+}

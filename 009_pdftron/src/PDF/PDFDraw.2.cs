@@ -1,0 +1,7 @@
+using System.Drawing.Imaging;
+using pdftron.Common;
+using pdftron.SDF;
+
+namespace pdftron.PDF
+{
+}
