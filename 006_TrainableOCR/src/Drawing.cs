@@ -604,7 +604,7 @@ namespace TrainableOCR
                                 break;
                         }
                         
-                        viewToAddToList.ExtractBoxFile(Path.Combine(boxDirPath, file), localizedBitmap, document, ref loadedAnots, orientation);
+                        viewToAddToList.ExtractBoxFile(Path.Combine(boxDirPath, file), localizedBitmap, document, ref loadedAnots, orientation, false);
                     }
                 }
 

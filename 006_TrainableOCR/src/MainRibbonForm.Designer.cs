@@ -1406,7 +1406,7 @@ namespace TrainableOCR
 			// 
 			// boxCharacteristicsBindingSource
 			// 
-			this.boxCharacteristicsBindingSource.DataSource = typeof(BelnoVio.Presentation.BoxCharacteristics);
+			this.boxCharacteristicsBindingSource.DataSource = typeof(TrainableOCR.BoxCharacteristics);
 			// 
 			// gridViewBoxCharacteristics
 			// 
@@ -1492,7 +1492,7 @@ namespace TrainableOCR
 			// 
 			// boxCharacteristicsBindingSource1
 			// 
-			this.boxCharacteristicsBindingSource1.DataSource = typeof(BelnoVio.Presentation.BoxCharacteristics);
+			this.boxCharacteristicsBindingSource1.DataSource = typeof(TrainableOCR.BoxCharacteristics);
 			// 
 			// drawingMenu
 			// 

@@ -129,7 +129,7 @@ namespace TrainableOCR
                 return;
             }
 
-            int pageRotation = GetDoc().GetPage(cur_page).GetRotation();
+            int pageRotation = (int)GetDoc().GetPage(cur_page).GetRotation();
 
             foreach (Annot annot in SelectedAnnotations)
             {

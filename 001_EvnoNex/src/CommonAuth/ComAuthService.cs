@@ -462,6 +462,9 @@ namespace EvnoNex.CommonAuth
                     throw new ArgumentException("The Environment value was not recognized.", environment);
             }
 
+            // The PermissionsApiUrl setting, where present, points the calls at another host.
+            apiUrl = System.Configuration.ConfigurationManager.AppSettings["PermissionsApiUrl"] ?? apiUrl;
+
             if (string.IsNullOrEmpty(apiUrl))
                 throw new ArgumentException("Api url was null or empty.", nameof(apiUrl));
 

@@ -7,7 +7,7 @@ namespace DrariVia.LorroLio {
     /// <summary>
     /// Details about the user's prefered or current export template.
     /// </summary>
-    internal class ExportTemplateDetails : IEquatable<ExportTemplateDetails> {
+    public class ExportTemplateDetails : IEquatable<ExportTemplateDetails> {
 
         /// <summary>
         /// Missing takes part in equality although it is never serialized, so two otherwise

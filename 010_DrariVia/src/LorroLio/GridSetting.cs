@@ -45,7 +45,7 @@ namespace DrariVia.LorroLio {
         }
         
         [XmlAttribute(AttributeName="LabelColor")]
-        private int labelColor { 
+        public int labelColor { 
             get { return LabelColor.ToArgb(); } 
             set { LabelColor = Color.FromArgb(value); } 
         }

@@ -6,7 +6,7 @@ using DrariVia.Measurements;
 
 namespace DrariVia.LorroLio
 {
-    internal class Measurement : IComparable<Measurement>
+    public class Measurement : IComparable<Measurement>
     {
         private string name;
         private string value;

@@ -340,7 +340,7 @@ namespace DrariVia.Measurements
                         case AttributeType.GeomTolerance:
                         case AttributeType.Symbol:
                         case AttributeType.Other:
-                            measurementStatus = ProcessOther(characteristicMeasurementProperties, measurementToProcess, isMeasurementEmpty, measurementStatus);
+                            measurementStatus = ProcessOther(characteristicMeasurementProperties, measurements, isMeasurementEmpty, measurementStatus);
                             break;
                         // Even a numeric Note is classed only by status words found in its
                         // displayed text.
@@ -420,6 +420,7 @@ namespace DrariVia.Measurements
             try
             {
                 NumberProcessing.TryParse(characteristicMeasurementProperties.UpperLimit, out upperLimit);
+                upperLimit = ProcessBonusTolerance(measurementCompare, upperLimit);
             }
             catch (Exception)
             {

@@ -5,7 +5,7 @@ using System.Xml.Serialization;
 namespace DrariVia.LorroLio.Lists
 {
     [XmlRootAttribute("ExtCustomField")]
-    class CustomField : InspectionListObject
+    public class CustomField : InspectionListObject
     {
         private bool editable_;
         private List<string> custom_field_values;

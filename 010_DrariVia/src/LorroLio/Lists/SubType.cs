@@ -5,7 +5,7 @@ using System.Xml.Serialization;
 namespace DrariVia.LorroLio.Lists
 {
     [XmlRoot]
-    class SubType : InspectionListObject
+    public class SubType : InspectionListObject
     {
         /// <summary>
         /// The copy shares the Units array with the original, and Id returns to -1.

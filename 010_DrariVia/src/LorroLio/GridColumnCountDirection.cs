@@ -1,0 +1,10 @@
+namespace DrariVia.LorroLio
+{
+    /// <summary>
+    /// Direction in which grid columns are counted.
+    /// </summary>
+    public enum GridColumnCountDirection
+    {
+        RightToLeft
+    }
+}

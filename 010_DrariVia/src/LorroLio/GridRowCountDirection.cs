@@ -1,0 +1,10 @@
+namespace DrariVia.LorroLio
+{
+    /// <summary>
+    /// Direction in which grid rows are counted.
+    /// </summary>
+    public enum GridRowCountDirection
+    {
+        BottomToTop
+    }
+}
