@@ -88,7 +88,6 @@ namespace CommonAuth
                 }
                 else
                     results = new ZENVAVIKResults { StatusCode = StatusCode.Canceled };
-                results.LogText = form.LogText;
             }
             return ToCredentials(results);
         }

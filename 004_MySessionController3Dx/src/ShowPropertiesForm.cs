@@ -31,6 +31,10 @@ namespace MySessionController3Dx
             var path = $"{_spaceURL}/webapps/EditPropWintop/EditPropWintop.html?addinmode=catiav5&readonly=false&tenant={tenant}";
 
             _spdscef = new SPdscef(this);
+
+            var cefHelper = MyCefHelper.GetInstance();
+            cefHelper.RelayMessage += (sender, e) => _spdscef.sendString(e);
+            cefHelper.InitBrowser(path, _DSCEF, null, pCef.Handle.ToInt64());
         }
 
         public void bCancel()

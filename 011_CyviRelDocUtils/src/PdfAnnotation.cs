@@ -13,7 +13,7 @@ namespace CyviRel.DocUtils
 		internal PdfAnnotation(int page, WidgetAnnotation widget)
 		{
 			Page = page;
-			Name = widget.Name;
+			Name = widget.FullName;
 		}
 
 		public int Page { get; private set; }

@@ -105,20 +105,28 @@ namespace Aspose.Pdf
 
         public void Encrypt(string userPassword, string ownerPassword, DocumentPrivilege privileges, CryptoAlgorithm cryptoAlgorithm, bool usePdf20)
         {
-            var settings = Pdf.SecuritySettings;
-            settings.UserPassword = userPassword;
-            settings.OwnerPassword = ownerPassword;
-            Pdf.SecurityHandler.SetEncryptionToV5();
-            settings.PermitAssembleDocument = privileges.AllowAssembly;
-            settings.PermitExtractContent = privileges.AllowCopy;
-            settings.PermitPrint = privileges.AllowPrint || privileges.AllowDegradedPrinting;
-            settings.PermitFullQualityPrint = privileges.AllowPrint;
-            settings.PermitFormsFill = privileges.AllowFillIn;
-            settings.PermitAnnotations = privileges.AllowModifyAnnotations;
-            settings.PermitModifyDocument = privileges.AllowModifyContents;
+            SetEncryption(Pdf, userPassword, ownerPassword, privileges.AllowAssembly, privileges.AllowCopy,
+                privileges.AllowPrint || privileges.AllowDegradedPrinting, privileges.AllowPrint, privileges.AllowFillIn,
+                privileges.AllowModifyAnnotations, privileges.AllowModifyContents);
             lock (OwnerPasswords)
                 if (!OwnerPasswords.Contains(ownerPassword))
                     OwnerPasswords.Add(ownerPassword);
+        }
+
+        static void SetEncryption(PdfSharp.Pdf.PdfDocument pdf, string userPassword, string ownerPassword, bool assemble, bool copy,
+            bool print, bool fullQualityPrint, bool fillIn, bool annotations, bool modify)
+        {
+            var settings = pdf.SecuritySettings;
+            pdf.SecurityHandler.SetEncryptionToV5();
+            settings.UserPassword = userPassword;
+            settings.OwnerPassword = ownerPassword;
+            settings.PermitAssembleDocument = assemble;
+            settings.PermitExtractContent = copy;
+            settings.PermitPrint = print;
+            settings.PermitFullQualityPrint = fullQualityPrint;
+            settings.PermitFormsFill = fillIn;
+            settings.PermitAnnotations = annotations;
+            settings.PermitModifyDocument = modify;
         }
 
         public void Decrypt()
@@ -152,7 +160,7 @@ namespace Aspose.Pdf
         /// </summary>
         internal byte[] ToBytes()
         {
-            foreach (var page in Pages)
+            foreach (var page in Pages.ToList())
                 page.RenderParagraphs();
 
             byte[] bytes;
@@ -184,19 +192,31 @@ namespace Aspose.Pdf
             _pig = null;
         }
 
+        /// <summary>
+        /// An encrypted file is opened with an owner password that this process encrypted with; it
+        /// is encrypted again on save (AES-256, empty user password), with the rights it had.
+        /// </summary>
         static PdfSharp.Pdf.PdfDocument OpenPdf(byte[] bytes)
         {
             int tried = 0;
-            return PdfReader.Open(new MemoryStream(bytes), PdfDocumentOpenMode.Modify, args =>
+            string password = null;
+            var pdf = PdfReader.Open(new MemoryStream(bytes), PdfDocumentOpenMode.Modify, args =>
             {
                 lock (OwnerPasswords)
                 {
                     if (tried < OwnerPasswords.Count)
-                        args.Password = OwnerPasswords[tried++];
+                        password = args.Password = OwnerPasswords[tried++];
                     else
                         args.Abort = true;
                 }
             });
+            if (password != null)
+            {
+                var s = pdf.SecuritySettings;
+                SetEncryption(pdf, "", password, s.PermitAssembleDocument, s.PermitExtractContent, s.PermitPrint,
+                    s.PermitFullQualityPrint, s.PermitFormsFill, s.PermitAnnotations, s.PermitModifyDocument);
+            }
+            return pdf;
         }
 
         static byte[] ReadAll(Stream stream)

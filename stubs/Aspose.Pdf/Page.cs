@@ -47,12 +47,11 @@ namespace Aspose.Pdf
             return List[Count - 1];
         }
 
-        internal Page Insert(int number)
+        internal Page Insert(int number, double width, double height)
         {
-            var source = _doc.Pdf.Pages[number - 2];
             var pdfPage = _doc.Pdf.InsertPage(number - 1);
-            pdfPage.Width = source.Width;
-            pdfPage.Height = source.Height;
+            pdfPage.Width = XUnit.FromPoint(width);
+            pdfPage.Height = XUnit.FromPoint(height);
             var page = new Page(_doc, number);
             _pages.Insert(number - 1, page);
             for (int i = number; i < _pages.Count; i++)
@@ -150,7 +149,8 @@ namespace Aspose.Pdf
 
         /// <summary>
         /// Draws the images added as paragraphs, from the top-left margin, each no larger than the
-        /// space within the margins; a further frame of a multi-page image gets a new page after this one.
+        /// space within the margins; a further frame of a multi-page image gets a new page after this
+        /// one, of the frame's size and this page's margins.
         /// </summary>
         internal void RenderParagraphs()
         {
@@ -161,7 +161,8 @@ namespace Aspose.Pdf
                 for (int i = 0; i < frames.Count; i++)
                 {
                     if (i > 0)
-                        page = _doc.Pages.Insert(page.Number + 1);
+                        page = _doc.Pages.Insert(page.Number + 1, frames[i].Width + PageInfo.Margin.Left + PageInfo.Margin.Right,
+                            frames[i].Height + PageInfo.Margin.Top + PageInfo.Margin.Bottom);
                     using (var gfx = XGraphics.FromPdfPage(page.PdfPage))
                     using (var ximage = XImage.FromStream(new MemoryStream(frames[i].Png)))
                     {

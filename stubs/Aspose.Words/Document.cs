@@ -1,5 +1,5 @@
 // Stand-in for Aspose.Words: a document loaded from MHTML (read with MimeKit, its HTML reduced to paragraphs of text)
-// and saved as PDF with PDFsharp/MigraDoc 6.2.4 in Debian's DejaVu fonts; only the members CyviRel.DocUtils calls.
+// and saved as PDF with PDFsharp/MigraDoc 6.2.4 in the fonts of the Aspose.Pdf stand-in's resolver; only the members CyviRel.DocUtils calls.
 using System;
 using System.Collections.Generic;
 using System.IO;
@@ -7,7 +7,6 @@ using System.Linq;
 using System.Net;
 using System.Text.RegularExpressions;
 using MigraDoc.Rendering;
-using PdfSharp.Fonts;
 
 namespace Aspose.Words
 {
@@ -53,8 +52,7 @@ namespace Aspose.Words
 		{
 			if (saveOptions.SaveFormat != SaveFormat.Pdf)
 				throw new NotSupportedException("This stand-in saves PDF only.");
-			if (GlobalFontSettings.FontResolver == null)
-				GlobalFontSettings.FontResolver = new DejaVuFontResolver();
+			Aspose.Pdf.SystemFontResolver.Register();
 
 			var doc = new MigraDoc.DocumentObjectModel.Document();
 			doc.Styles["Normal"].Font.Name = "DejaVu Sans";
@@ -66,20 +64,6 @@ namespace Aspose.Words
 			var renderer = new PdfDocumentRenderer { Document = doc };
 			renderer.RenderDocument();
 			renderer.PdfDocument.Save(stream, false);
-		}
-	}
-
-	/// <summary>Gives PDFsharp Debian's DejaVu Sans for every font family.</summary>
-	class DejaVuFontResolver : IFontResolver
-	{
-		public FontResolverInfo ResolveTypeface(string familyName, bool isBold, bool isItalic)
-		{
-			return new FontResolverInfo("DejaVuSans" + (isBold || isItalic ? "-" : "") + (isBold ? "Bold" : "") + (isItalic ? "Oblique" : ""));
-		}
-
-		public byte[] GetFont(string faceName)
-		{
-			return File.ReadAllBytes("/usr/share/fonts/truetype/dejavu/" + faceName + ".ttf");
 		}
 	}
 }

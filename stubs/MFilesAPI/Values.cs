@@ -42,15 +42,10 @@ namespace MFilesAPI
 		public MFDataType DataType { get; set; }
 		public object Value { get; set; }
 
-		public void SetValue(MFDataType dataType, object value)
-		{
-			DataType = dataType;
-			Value = value;
-		}
-
 		public void SetValueToLookup(Lookup lookup)
 		{
-			SetValue(MFDataType.MFDatatypeLookup, lookup);
+			DataType = MFDataType.MFDatatypeLookup;
+			Value = lookup;
 		}
 
 		public Lookup GetValueAsLookup()

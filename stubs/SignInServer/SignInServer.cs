@@ -163,9 +163,9 @@ namespace SignInServer
 
         private string IssueToken(User user)
         {
-            DateTime now = DateTime.UtcNow;
-            var claims = new[] { new Claim("user_id", user.Id), new Claim("sub", user.Id), new Claim("email", user.Email) };
-            var token = new JwtSecurityToken(Issuer, ProjectId, claims, now.AddSeconds(-1), now.AddSeconds(TokenLifetimeSeconds),
+            DateTime now = DateTime.UtcNow, expires = now.AddSeconds(TokenLifetimeSeconds);
+            var claims = new[] { new Claim("user_id", user.Id), new Claim("sub", user.Id), new Claim("email", user.Email), new Claim("jti", Guid.NewGuid().ToString("N")) };
+            var token = new JwtSecurityToken(Issuer, ProjectId, claims, (expires < now ? expires : now).AddSeconds(-60), expires,
                 new SigningCredentials(m_Key, SecurityAlgorithms.RsaSha256));
             return new JwtSecurityTokenHandler().WriteToken(token);
         }

@@ -14,9 +14,9 @@ Friend Class EditorRun
     Public ExcelLeftOpen As Boolean
     Public EditorClosed As Boolean
     Private failure As Exception
-    Private ReadOnly steps As New Queue(Of Func(Of Boolean))
+    Private ReadOnly steps As New Queue(Of Func(Of Action))
 
-    Public Shared Function Play(args As String(), ParamArray steps As Func(Of EditorRun, Boolean)()) As EditorRun
+    Public Shared Function Play(args As String(), ParamArray steps As Func(Of EditorRun, Action)()) As EditorRun
         Dim run As New EditorRun()
         For Each s In steps
             Dim stepOf = s
@@ -25,7 +25,10 @@ Friend Class EditorRun
         Dim t As New Thread(Sub() run.RunEditor(args))
         t.SetApartmentState(ApartmentState.STA)
         t.Start()
-        t.Join()
+        If Not t.Join(60000) Then
+            t.Abort()
+            Throw New TimeoutException("The editor did not end")
+        End If
         If run.failure IsNot Nothing Then Throw New Exception("The run failed: " & run.failure.Message, run.failure)
         Return run
     End Function
@@ -34,21 +37,23 @@ Friend Class EditorRun
         Dim clock = Diagnostics.Stopwatch.StartNew()
         Dim timer As New System.Windows.Forms.Timer() With {.Interval = 100}
         AddHandler timer.Tick, Sub()
-                                   Try
-                                       While steps.Count > 0 AndAlso steps.Peek()()
-                                           steps.Dequeue()
-                                       End While
-                                       If steps.Count > 0 AndAlso clock.Elapsed.TotalSeconds > 30 Then
-                                           Throw New TimeoutException(steps.Count & " steps not done")
-                                       End If
-                                   Catch ex As Exception
-                                       failure = ex
-                                       steps.Clear()
-                                       For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                           f.DialogResult = DialogResult.Ignore
-                                           f.Close()
-                                       Next
-                                   End Try
+                                   If steps.Count = 0 Then Return
+                                   If clock.Elapsed.TotalSeconds > 30 Then
+                                       Abort(New TimeoutException(steps.Count & " steps not done"))
+                                       Return
+                                   End If
+                                   ' One step a tick, run from the message loop: the tick must not block in a modal
+                                   ' dialog, or no later tick comes.
+                                   Dim act = steps.Peek()()
+                                   If act Is Nothing Then Return
+                                   steps.Dequeue()
+                                   Form.BeginInvoke(New MethodInvoker(Sub()
+                                                                          Try
+                                                                              act()
+                                                                          Catch ex As Exception
+                                                                              Abort(ex)
+                                                                          End Try
+                                                                      End Sub))
                                End Sub
         timer.Start()
         Form = New frm_xPathEditor(args)
@@ -64,6 +69,15 @@ Friend Class EditorRun
         If failure Is Nothing AndAlso steps.Count > 0 Then failure = New Exception(steps.Count & " steps left when the editor closed")
     End Sub
 
+    Private Sub Abort(ex As Exception)
+        If failure Is Nothing Then failure = ex
+        steps.Clear()
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            f.DialogResult = DialogResult.Ignore
+            f.Close()
+        Next
+    End Sub
+
     Private Shared Function OpenDialog(typeName As String) As Form
         Return Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = typeName AndAlso f.Visible)
     End Function
@@ -73,13 +87,14 @@ Friend Class EditorRun
     End Function
 
     ''' <summary>Answers the open message box with the button of that text, keeping its message.</summary>
-    Public Shared Function Answer(button As String) As Func(Of EditorRun, Boolean)
+    Public Shared Function Answer(button As String) As Func(Of EditorRun, Action)
         Return Function(run)
                    Dim box = OpenDialog("MessageBoxForm")
-                   If box Is Nothing Then Return False
-                   run.Messages.Add(MessageText(box))
-                   ButtonOf(box, button).PerformClick()
-                   Return True
+                   If box Is Nothing Then Return Nothing
+                   Return Sub()
+                              run.Messages.Add(MessageText(box))
+                              ButtonOf(box, button).PerformClick()
+                          End Sub
                End Function
     End Function
 
@@ -90,26 +105,26 @@ Friend Class EditorRun
     End Function
 
     ''' <summary>Types the path into the open file dialog and confirms it; Nothing cancels the dialog.</summary>
-    Public Shared Function PickFile(path As String) As Func(Of EditorRun, Boolean)
+    Public Shared Function PickFile(path As String) As Func(Of EditorRun, Action)
         Return Function(run)
                    Dim dialog = OpenDialog("DialogForm")
-                   If dialog Is Nothing Then Return False
-                   If path Is Nothing Then
-                       ButtonOf(dialog, "Cancel").PerformClick()
-                   Else
-                       dialog.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
-                       dialog.Controls.OfType(Of Button)().First(Function(b) b.Text = "Open" OrElse b.Text = "Save").PerformClick()
-                   End If
-                   Return True
+                   If dialog Is Nothing Then Return Nothing
+                   Return Sub()
+                              If path Is Nothing Then
+                                  ButtonOf(dialog, "Cancel").PerformClick()
+                              Else
+                                  dialog.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
+                                  dialog.Controls.OfType(Of Button)().First(Function(b) b.Text = "Open" OrElse b.Text = "Save").PerformClick()
+                              End If
+                          End Sub
                End Function
     End Function
 
     ''' <summary>Acts on the editor once it is shown and no dialog is open.</summary>
-    Public Shared Function OnEditor(action As Action(Of frm_xPathEditor)) As Func(Of EditorRun, Boolean)
+    Public Shared Function OnEditor(action As Action(Of frm_xPathEditor)) As Func(Of EditorRun, Action)
         Return Function(run)
-                   If Not run.Form.Visible OrElse OpenDialog("MessageBoxForm") IsNot Nothing OrElse OpenDialog("DialogForm") IsNot Nothing Then Return False
-                   action(run.Form)
-                   Return True
+                   If Not run.Form.Visible OrElse OpenDialog("MessageBoxForm") IsNot Nothing OrElse OpenDialog("DialogForm") IsNot Nothing Then Return Nothing
+                   Return Sub() action(run.Form)
                End Function
     End Function
 
@@ -134,7 +149,7 @@ Friend Class EditorRun
     End Sub
 
     Public Shared Sub Click(form As Form, button As String)
-        Find(Of ButtonBase)(form, button).PerformClick()
+        Find(Of Button)(form, button).PerformClick()
     End Sub
 
     ''' <summary>Writes a one-sheet OpenXML template whose A1 holds the text.</summary>

@@ -319,6 +319,7 @@ namespace WebService3DX
 				
 				Encoding responseEncoding = Encoding.GetEncoding("utf-8");
 				webResponse = new StreamReader(webStream, responseEncoding).ReadToEnd();
+				webStream.Close();
 				
 				fileInfoJSONData = (FileInfoJSONData)new DataContractJsonSerializer(typeof(FileInfoJSONData)).
 							  ReadObject(new MemoryStream(Encoding.UTF8.GetBytes(webResponse)));
@@ -404,6 +405,7 @@ namespace WebService3DX
 			        
 			Encoding responseEncoding = Encoding.GetEncoding("utf-8");
 			webResponse = new StreamReader(webStream, responseEncoding).ReadToEnd();
+			webStream.Close();
 			Trace.WriteLine("\nResponse stream received:\n" + webResponse);
 			Trace.WriteLine("");
 	
@@ -442,6 +444,7 @@ namespace WebService3DX
 			Stream webStream1 = (request1.GetResponse()).GetResponseStream();
 			
 			webResponse = new StreamReader(webStream1, responseEncoding).ReadToEnd();
+			webStream1.Close();
 			Trace.WriteLine("\nResponse stream received:\n" + webResponse);
 			Trace.WriteLine("");
 		}
@@ -657,6 +660,7 @@ namespace WebService3DX
 				
 				Encoding responseEncoding = Encoding.GetEncoding("utf-8");
 				webResponse = new StreamReader(webStream, responseEncoding).ReadToEnd();
+				webStream.Close();
 				// The document is read again to get its id for the update body. After a revise
 				// this is the new revision's id.
 				FileInfoJSONData fileInfoJSONData1 = (FileInfoJSONData)new DataContractJsonSerializer(typeof(FileInfoJSONData)).
@@ -892,6 +896,7 @@ namespace WebService3DX
 			Stream webStream = (request.GetResponse()).GetResponseStream();
 			Encoding responseEncoding = Encoding.GetEncoding("utf-8");
 			webResponse = new StreamReader(webStream, responseEncoding).ReadToEnd();
+			webStream.Close();
 			Trace.WriteLine("\nResponse stream received:\n" + webResponse);
 			Trace.WriteLine("");
 
@@ -922,7 +927,9 @@ namespace WebService3DX
 				request.Proxy.Credentials = new NetworkCredential(GetProxyUsername(spaceURL), GetProxyPassword(spaceURL));
 			}
 
-			webResponse = new StreamReader(request1.GetResponse().GetResponseStream(), responseEncoding).ReadToEnd();
+			Stream webStream1 = request1.GetResponse().GetResponseStream();
+			webResponse = new StreamReader(webStream1, responseEncoding).ReadToEnd();
+			webStream1.Close();
 			Trace.WriteLine("\nResponse stream received:\n" + webResponse);
 			Trace.WriteLine("");
 
@@ -948,7 +955,7 @@ namespace WebService3DX
 			try
 			{
 				// The file name is joined by plain concatenation, so downloadFilePath must already
-				// end in a separator. The cache paths built in this file always end in "\\".
+				// end in a separator. The cache paths built in this file always end in one.
 				string targetPath = downloadFilePath + str.Item2;
 				if (!IsInsideFolder(downloadFilePath, targetPath))
 				{
@@ -999,14 +1006,14 @@ namespace WebService3DX
 				int lastIndex = cacheDir.LastIndexOf('/');
 				if (lastIndex != -1)
 				{
-					actualCache = _iec.BaseMyInspectionWorkDirectory + cacheDir.Substring(lastIndex + 1) + "\\";
+					actualCache = _iec.BaseMyInspectionWorkDirectory + cacheDir.Substring(lastIndex + 1) + Path.DirectorySeparatorChar;
 				}
 			}
 			else
 			{
 				// Other caches get a per-document folder; cacheDir must end in a separator, for
 				// example "C:\cache\" + id + "\".
-				actualCache = cacheDir + physId + "\\";
+				actualCache = cacheDir + physId + Path.DirectorySeparatorChar;
 			}
             try
             {

@@ -4,22 +4,24 @@ using System.Runtime.InteropServices;
 using Newtonsoft.Json;
 using System.Runtime.Serialization.Json;
 
-namespace WebService3DX
+namespace CookieJson
 {
     /// <summary>
     /// Shape of one cookie entry as stored in JSON; domain, name and value are enough to rebuild
     /// the cookie for a request.
     /// </summary>
-    public class CookieJson
-    {
         public class Rootobject
         {
             public string domain { get; set; }
             public string name { get; set; }
             public string value { get; set; }
+            public string path { get; set; }
         }
 
-    }
+}
+
+namespace WebService3DX
+{
 
     /// <summary>
     /// Exposed to COM so non-.NET callers can read a document's server state through the

@@ -1,5 +1,5 @@
 // Stand-in for Aspose.Pdf.Generator.Pdf: BindXML runs the XSLT with System.Xml.Xsl, and Save lays the resulting generator
-// XML out into a PDF with PDFsharp/MigraDoc 6.2.4 in Debian's DejaVu fonts. Only the members 012 calls, and only these
+// XML out into a PDF with PDFsharp/MigraDoc 6.2.4 (fonts: SystemFontResolver). Only the members 012 calls, and only these
 // elements (any namespace; sizes in points): Pdf > Section (PageWidth, PageHeight, Margin) > Text (FontSize,
 // IsTrueTypeFontBold, IsTrueTypeFontItalic, Alignment Left|Center|Right|Justify, MarginTop) > Segment (the same font
 // attributes), Table (ColumnWidths "w1 w2 ...") > Row > Cell > Text, and Image (File, FixWidth, FixHeight).
@@ -15,7 +15,6 @@ namespace Aspose.Pdf.Generator
 	using MigraDoc.DocumentObjectModel;
 	using MigraDoc.DocumentObjectModel.Tables;
 	using MigraDoc.Rendering;
-	using PdfSharp.Fonts;
 
 	public class Pdf
 	{
@@ -54,8 +53,7 @@ namespace Aspose.Pdf.Generator
 		{
 			if (_xml == null)
 				throw new InvalidOperationException("No XML is bound.");
-			if (GlobalFontSettings.FontResolver == null)
-				GlobalFontSettings.FontResolver = new DejaVuFontResolver();
+			SystemFontResolver.Register();
 
 			var doc = new Document();
 			doc.Styles["Normal"].Font.Name = "DejaVu Sans";
@@ -144,20 +142,6 @@ namespace Aspose.Pdf.Generator
 		static System.Collections.Generic.IEnumerable<XmlElement> Children(XmlElement parent, string localName)
 		{
 			return parent.ChildNodes.OfType<XmlElement>().Where(e => e.LocalName == localName);
-		}
-
-		/// <summary>Gives PDFsharp Debian's DejaVu Sans for every font family.</summary>
-		class DejaVuFontResolver : IFontResolver
-		{
-			public FontResolverInfo ResolveTypeface(string familyName, bool isBold, bool isItalic)
-			{
-				return new FontResolverInfo("DejaVuSans" + (isBold || isItalic ? "-" : "") + (isBold ? "Bold" : "") + (isItalic ? "Oblique" : ""));
-			}
-
-			public byte[] GetFont(string faceName)
-			{
-				return File.ReadAllBytes("/usr/share/fonts/truetype/dejavu/" + faceName + ".ttf");
-			}
 		}
 	}
 }

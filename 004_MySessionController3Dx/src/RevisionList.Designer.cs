@@ -1,0 +1,7 @@
+namespace MySessionController3Dx
+{
+    partial class RevisionList
+    {
+        private CefHelper.MyCefHelper cefHelper;
+    }
+}
