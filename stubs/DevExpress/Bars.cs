@@ -297,7 +297,7 @@ namespace DevExpress.XtraBars.Ribbon
     /// <summary>The ribbon as a tool strip: the application menu, then the item links of each page, groups set apart.</summary>
     public class RibbonControl : ToolStrip, ISupportInitialize
     {
-        public RibbonControl() { Dock = DockStyle.Top; GripStyle = ToolStripGripStyle.Hidden; }
+        public RibbonControl() { Dock = DockStyle.Top; GripStyle = ToolStripGripStyle.Hidden; LayoutStyle = ToolStripLayoutStyle.Flow; }
 
         public ApplicationMenu ApplicationButtonDropDownControl { get; set; }
         public Image ApplicationIcon { get; set; }

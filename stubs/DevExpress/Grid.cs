@@ -1,4 +1,4 @@
-// Stand-in for DevExpress.XtraGrid (not served): the grid control is a DataGridView over the bound list,
+// Stand-in for DevExpress.XtraGrid (not served): the grid control is a DataGridView showing the bound list,
 // its grid view the selection, row-style and key events the program handles.
 using System;
 using System.Collections.Generic;
@@ -45,7 +45,7 @@ namespace DevExpress.XtraGrid.Views.Base
     {
         public string Name { get; set; }
         public void BeginInit() { }
-        public void EndInit() { }
+        public virtual void EndInit() { }
     }
 }
 
@@ -105,12 +105,15 @@ namespace DevExpress.XtraGrid.Views.Grid
             return grid.SelectedRows.Cast<DataGridViewRow>().Select(r => r.Index).OrderBy(i => i).ToArray();
         }
 
+        /// <summary>The columns are shown once the designer has set them up.</summary>
+        public override void EndInit() { grid?.SyncColumns(); }
+
         public int GetDataSourceRowIndex(int rowHandle) { return rowHandle; }
 
         public string GetRowCellDisplayText(int rowHandle, GridColumn column)
         {
             if (grid == null || column == null || rowHandle < 0 || rowHandle >= grid.Rows.Count) return "";
-            object item = grid.Rows[rowHandle].DataBoundItem;
+            object item = grid.Rows[rowHandle].Tag;
             PropertyDescriptor prop = item == null ? null : TypeDescriptor.GetProperties(item)[column.FieldName];
             return prop == null ? "" : Convert.ToString(prop.GetValue(item));
         }
@@ -190,7 +193,9 @@ namespace DevExpress.XtraGrid
     public class GridControl : DataGridView
     {
         private GridView mainView;
+        private object source;
         private int userInput;
+        private int filling;
 
         public GridControl()
         {
@@ -224,9 +229,54 @@ namespace DevExpress.XtraGrid
             Columns.Clear();
             foreach (var column in mainView.Columns.Where(c => c.Visible).OrderBy(c => c.VisibleIndex))
             {
-                column.View = new DataGridViewTextBoxColumn { DataPropertyName = column.FieldName, HeaderText = column.Caption, Name = column.Name, SortMode = DataGridViewColumnSortMode.NotSortable };
+                column.View = new DataGridViewTextBoxColumn { HeaderText = column.Caption, Name = column.Name, SortMode = DataGridViewColumnSortMode.NotSortable };
                 Columns.Add(column.View);
             }
+            FillRows();
+        }
+
+        /// <summary>The bound list; its rows are shown as the list changes (Mono's own binding of the grid is not relied on).</summary>
+        public new object DataSource
+        {
+            get { return source; }
+            set
+            {
+                if (source is IBindingList) ((IBindingList)source).ListChanged -= OnListChanged;
+                source = value;
+                if (source is IBindingList) ((IBindingList)source).ListChanged += OnListChanged;
+                FillRows();
+            }
+        }
+
+        private void OnListChanged(object sender, ListChangedEventArgs e) { FillRows(); }
+
+        /// <summary>One row per list item, its cells the items' field values; the selected row indexes stay selected.</summary>
+        private void FillRows()
+        {
+            var list = source as System.Collections.IList;
+            var selected = SelectedRows.Cast<DataGridViewRow>().Select(r => r.Index).ToList();
+            filling++;
+            try
+            {
+                Rows.Clear();
+                if (list == null || mainView == null) return;
+                var columns = mainView.Columns.Where(c => c.View != null).ToList();
+                foreach (object item in list)
+                {
+                    var row = new DataGridViewRow();
+                    row.CreateCells(this);
+                    foreach (var column in columns)
+                    {
+                        PropertyDescriptor prop = TypeDescriptor.GetProperties(item)[column.FieldName];
+                        row.Cells[column.View.Index].Value = prop == null ? null : prop.GetValue(item);
+                    }
+                    row.Tag = item;
+                    Rows.Add(row);
+                }
+                ClearSelection();
+                foreach (int i in selected) if (i < Rows.Count) Rows[i].Selected = true;
+            }
+            finally { filling--; }
         }
 
         protected override void OnMouseDown(MouseEventArgs e) { userInput++; try { base.OnMouseDown(e); } finally { userInput--; } }
@@ -236,7 +286,7 @@ namespace DevExpress.XtraGrid
         protected override void OnSelectionChanged(EventArgs e)
         {
             base.OnSelectionChanged(e);
-            if (userInput > 0) mainView?.OnUserSelectionChanged();
+            if (userInput > 0 && filling == 0) mainView?.OnUserSelectionChanged();
         }
 
         protected override void OnKeyDown(KeyEventArgs e)

@@ -23,7 +23,7 @@ namespace TrainableOCR.Tests
         /// <summary>Clicks a ribbon item: its ItemClick runs the form's handler.</summary>
         public static void Click(MainRibbonForm form, string item) => Field<DevExpress.XtraBars.BarItem>(form, item).PerformClick();
 
-        /// <summary>Runs the action and answers the message box it shows with the button; returns the box's text.</summary>
+        /// <summary>Runs the action and answers the message box it shows with the button; returns the box's caption.</summary>
         public static string Answer(string button, Action action)
         {
             string text = null;
@@ -35,7 +35,7 @@ namespace TrainableOCR.Tests
                     var b = f.Controls.OfType<Button>().FirstOrDefault(x => x.Text.Replace("&", "") == button);
                     if (f.GetType().Name != "MessageBoxForm" || b == null) continue;
                     timer.Stop();
-                    text = string.Join(" ", f.Controls.Cast<Control>().Select(c => c.Text));
+                    text = f.Text;
                     b.PerformClick();
                 }
             };
