@@ -7,6 +7,7 @@ using System.Drawing.Imaging;
 using System.Linq;
 using pdftron.PDF;
 using pdftron.Filters;
+using BitMiracle.LibTiff.Classic;
 namespace TrainableOCR
 {
     class TrainableOCRHelper
@@ -63,14 +64,37 @@ namespace TrainableOCR
                 }
 
                 // Each frame is appended in page order, so frame i of the TIFF is PDF page i + 1.
-                outputTiffImage.SaveAdd(pageImages[i], EncoderParams);
+                // Mono's Bitmap.SaveAdd is not implemented, so LibTiff appends the frame and closes the file.
+                AppendTiffFrame(outputFileName, pageImages[i]);
             }
 
-            // Flush closes the multipage file. Until this runs, the TIFF is incomplete and still
-            // held open by the encoder.
-            EncoderParams.Param[0] = new EncoderParameter(enc, (long)EncoderValue.Flush);
-            outputTiffImage.SaveAdd(EncoderParams);
             return outputTiffImage;
+        }
+
+        static void AppendTiffFrame(string fileName, Bitmap frame)
+        {
+            using (Tiff tif = Tiff.Open(fileName, "a"))
+            {
+                BitmapData data = frame.LockBits(new Rectangle(0, 0, frame.Width, frame.Height), ImageLockMode.ReadOnly, PixelFormat.Format24bppRgb);
+                tif.SetField(TiffTag.IMAGEWIDTH, frame.Width);
+                tif.SetField(TiffTag.IMAGELENGTH, frame.Height);
+                tif.SetField(TiffTag.BITSPERSAMPLE, 8);
+                tif.SetField(TiffTag.SAMPLESPERPIXEL, 3);
+                tif.SetField(TiffTag.PHOTOMETRIC, Photometric.RGB);
+                tif.SetField(TiffTag.COMPRESSION, Compression.LZW);
+                byte[] row = new byte[frame.Width * 3];
+                for (int y = 0; y < frame.Height; y++)
+                {
+                    System.Runtime.InteropServices.Marshal.Copy(data.Scan0 + y * data.Stride, row, 0, row.Length);
+                    for (int x = 0; x < row.Length; x += 3)
+                    {
+                        // GDI+ keeps pixels as BGR, TIFF as RGB.
+                        byte b = row[x]; row[x] = row[x + 2]; row[x + 2] = b;
+                    }
+                    tif.WriteScanline(row, y);
+                }
+                frame.UnlockBits(data);
+            }
         }
 
         #endregion
