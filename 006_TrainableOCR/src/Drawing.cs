@@ -527,10 +527,12 @@ namespace TrainableOCR
             List<Annot> loadedAnots = new List<Annot>();
             string boxDirPath = Path.Combine(Path.Combine(IXControls.IXPaths.GetApplicationDataFolder(), "TrainableOCR"), @"BoxFiles");
             List<string> files = new List<string>();
-            files.Add(Path.GetFileNameWithoutExtension(document.GetFileName()) + ".e_0.box");
-            files.Add(Path.GetFileNameWithoutExtension(document.GetFileName()) + ".e_90.box");
-            files.Add(Path.GetFileNameWithoutExtension(document.GetFileName()) + ".e_180.box");
-            files.Add(Path.GetFileNameWithoutExtension(document.GetFileName()) + ".e_270.box");
+            // The save names the box files after the drawing's stem without white space.
+            string boxStem = System.Text.RegularExpressions.Regex.Replace(Path.GetFileNameWithoutExtension(document.GetFileName()), @"\s+", "");
+            files.Add(boxStem + ".e_0.box");
+            files.Add(boxStem + ".e_90.box");
+            files.Add(boxStem + ".e_180.box");
+            files.Add(boxStem + ".e_270.box");
             // A temporary page image is written here only when a box file gets loaded, and it is
             // deleted in finally.
             string tifFile = Path.GetFileNameWithoutExtension(document.GetFileName()) + ".tif";

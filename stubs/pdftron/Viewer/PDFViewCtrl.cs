@@ -243,16 +243,14 @@ namespace pdftron.PDF
 
         #region Updates and painting
 
-        /// <summary>Redraws the view: the page is rendered again, for the document may have changed.</summary>
+        /// <summary>Redraws the view (the page's picture is rendered again when its rotation or crop box changed).</summary>
         public new void Update()
         {
-            ClearRendered();
             Invalidate();
         }
 
         public void Update(Rect updateRect)
         {
-            ClearRendered();
             Invalidate();
         }
 
