@@ -24,16 +24,6 @@ namespace EvnoNex
         PDFLinkResults GetPDFAutoLinks(PDFUtilRequest request);
     }
 
-    [ComVisible(true)]
-    [Guid("019c377d-333c-3eed-9990-33299735f45e")]
-    [InterfaceType(ComInterfaceType.InterfaceIsDual)]
-    public interface IAutoNameContent
-    {
-        CAutoNameResults CreateAutoNameJsonContent(
-            [MarshalAs(UnmanagedType.BStr)] string sheetNameFile,
-            [MarshalAs(UnmanagedType.BStr)] string sheetNumberFile);
-    }
-
     /// <summary>
     /// The numeric values are part of the COM contract, so keep OK at 0 and Error at 1.
     /// </summary>

@@ -9,18 +9,6 @@ using System.Security.Policy;
 
 namespace EvnoNex
 {
-    [Guid("0BEA6390-3391-3063-9A19-B1B0531D8EE3")]
-    [InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
-    [ComVisible(true)]
-    public interface IPDFUtil
-    {
-        void Initialize(string regCode);
-        PDFUtilResponse PDFToRaster(PDFUtilRequest request);
-        PDFUtilResponse ExtractPageAsPDF(PDFUtilRequest request);
-        PDFUtilResponse IsMultiPagePDF(PDFUtilRequest request);
-        PDFLinkResults GetPDFAutoLinks(PDFUtilRequest request);
-    }
-
     [Guid("ED1C0D7D-D523-39f5-885A-B4CDB613DBB4")]
     [ClassInterface(ClassInterfaceType.None)]
     [ComVisible(true)]

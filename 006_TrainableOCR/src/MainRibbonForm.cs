@@ -717,7 +717,7 @@ namespace TrainableOCR
 				if (view.GetRowCellDisplayText(e.RowHandle, view.Columns["Value"]) == "?")
 				{ e.Appearance.BackColor = Color.Red; e.Appearance.ForeColor = Color.White; }
 
-				e.Appearance.Font = new Font("SOLIDWORKS GDT", 8.25F);
+				e.Appearance.Font = new System.Drawing.Font("SOLIDWORKS GDT", 8.25F);
 
 			}
 		}
@@ -1385,7 +1385,7 @@ namespace TrainableOCR
 			this.labelControlCharacteristicsNumber.Text = currentCharacteristics.ToString() + "/" + totalCharacteristics.ToString();
 		}
 
-		public void showDrawingPopup(Point location)
+		public void showDrawingPopup(System.Drawing.Point location)
 		{
 			this.drawingMenu.ShowPopup(location);
 		}

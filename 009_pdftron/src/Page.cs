@@ -8,7 +8,7 @@ namespace PDF
 /// <summary>
 /// Represents a single page in a PDF document.
 /// </summary> 
-public class Page
+public partial class Page
 {
 	/// <summary>
 	/// Page trigger events.

@@ -6,6 +6,7 @@ using System.Windows.Forms;
 using DevExpress.XtraGrid.Views.Grid;
 using pdftron.PDF;
 using Xunit;
+using Point = System.Drawing.Point;
 
 [assembly: CollectionBehavior(DisableTestParallelization = true)]
 

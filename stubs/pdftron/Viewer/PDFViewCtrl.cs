@@ -44,8 +44,8 @@ namespace pdftron.PDF
         private Bitmap rendered;
         private string renderedKey;
 
-        private Point dragStart;
-        private Point lastDrag;
+        private System.Drawing.Point dragStart;
+        private System.Drawing.Point lastDrag;
         private bool dragging;
         private readonly List<Annot> band = new List<Annot>();
 
@@ -395,7 +395,7 @@ namespace pdftron.PDF
         /// pushed to the back of the page's annotations while dragging; the host removes them when the drag
         /// ends. A band left from an earlier drag is removed first.
         /// </summary>
-        private void StartBand(Point at)
+        private void StartBand(System.Drawing.Point at)
         {
             Page page = CurrentPageObject();
             for (int i = page.GetNumAnnots() - 1; i >= 0; i--)
@@ -414,13 +414,13 @@ namespace pdftron.PDF
             }
         }
 
-        private void MoveBand(Point to)
+        private void MoveBand(System.Drawing.Point to)
         {
             Rect r = ScreenRect(dragStart, to);
             foreach (Annot annot in band) if (annot.IsValid()) annot.SetRect(r);
         }
 
-        private Rect ScreenRect(Point a, Point b)
+        private Rect ScreenRect(System.Drawing.Point a, System.Drawing.Point b)
         {
             double x1 = a.X, y1 = a.Y, x2 = b.X, y2 = b.Y;
             ConvScreenPtToPagePt(ref x1, ref y1, currentPage);
@@ -429,7 +429,7 @@ namespace pdftron.PDF
         }
 
         /// <summary>Zooms so that the dragged area fills the window; a click zooms in by a quarter around the point.</summary>
-        private void ZoomToArea(Point a, Point b)
+        private void ZoomToArea(System.Drawing.Point a, System.Drawing.Point b)
         {
             int w = Math.Abs(b.X - a.X), h = Math.Abs(b.Y - a.Y);
             if (w < 3 || h < 3)
@@ -438,11 +438,11 @@ namespace pdftron.PDF
                 return;
             }
             double factor = Math.Min((double)ClientSize.Width / w, (double)ClientSize.Height / h);
-            ZoomAt(new Point((a.X + b.X) / 2, (a.Y + b.Y) / 2), factor);
+            ZoomAt(new System.Drawing.Point((a.X + b.X) / 2, (a.Y + b.Y) / 2), factor);
         }
 
         /// <summary>Multiplies the zoom and scrolls so that the page point under the given spot comes to the window's centre.</summary>
-        private void ZoomAt(Point at, double factor)
+        private void ZoomAt(System.Drawing.Point at, double factor)
         {
             PointF origin = PageOrigin();
             double px = (at.X - origin.X) / zoom, py = (at.Y - origin.Y) / zoom;

@@ -1,0 +1,207 @@
+using System;
+using System.Diagnostics;
+using System.Drawing;
+using System.IO;
+using System.Linq;
+using System.Windows.Forms;
+using pdftron.PDF;
+using PdfSharp.Drawing;
+using PdfSharp.Fonts;
+using PdfSharp.Pdf;
+using Xunit;
+
+namespace TrainableOCR.Tests
+{
+    /// <summary>The training jobs (save a .traineddata, auto extract, reload box files) through the main form, with tesseract.</summary>
+    public class TrainingTests : IDisposable
+    {
+        private static readonly string work = Path.Combine(IXControls.IXPaths.GetApplicationDataFolder(), "TrainableOCR");
+        private readonly string folder = Path.Combine(Path.GetTempPath(), "ocrtraining-" + Guid.NewGuid().ToString("N"));
+        private readonly MainRibbonForm form;
+        private readonly Drawing drawing;
+
+        public TrainingTests()
+        {
+            Directory.CreateDirectory(folder);
+            DrawingView.characteristics.Clear();
+            form = new MainRibbonForm { WindowState = FormWindowState.Normal, Size = new Size(1100, 800) };
+            form.Show();
+            Ui.Pump();
+            drawing = Ui.Field<Drawing>(form, "drawing");
+        }
+
+        public void Dispose()
+        {
+            form.Close();
+            form.Dispose();
+            DrawingView.characteristics.Clear();
+            Directory.Delete(folder, true);
+            if (Directory.Exists(Path.Combine(work, "BoxFiles")))
+                foreach (string box in Directory.GetFiles(Path.Combine(work, "BoxFiles"), "Training*"))
+                    File.Delete(box);
+        }
+
+        private DrawingView View => Ui.Field<MultiDrawingView>(form, "multiDrawingView").ActiveDrawingView;
+
+        private PDFDoc Open(string path)
+        {
+            PDFDoc doc = Drawing.LoadDrawingFromFile(ref path);
+            drawing.AddDrawingToView(doc, false);
+            drawing.LoadPreviousDataRelatedToDrawingFile(doc);
+            Ui.Pump();
+            return doc;
+        }
+
+        /// <summary>A PDF of 300 x 160 point pages, each with two words in large letters at x 30 and 200, base line 100.</summary>
+        private string TextPdf(string name, params string[] words)
+        {
+            if (GlobalFontSettings.FontResolver == null)
+                GlobalFontSettings.FontResolver = new DejaVuResolver();
+            var pdf = new PdfDocument();
+            for (int i = 0; i < words.Length; i += 2)
+            {
+                PdfPage page = pdf.AddPage();
+                page.Width = XUnit.FromPoint(300);
+                page.Height = XUnit.FromPoint(160);
+                using (XGraphics g = XGraphics.FromPdfPage(page))
+                {
+                    var font = new XFont("DejaVu Sans", 28);
+                    g.DrawString(words[i], font, XBrushes.Black, 30, 60);
+                    g.DrawString(words[i + 1], font, XBrushes.Black, 200, 60);
+                }
+            }
+            string path = Path.Combine(folder, name);
+            pdf.Save(path);
+            return path;
+        }
+
+        /// <summary>Auto extract over the page rectangle (points); returns the boxes it added.</summary>
+        private BoxCharacteristics[] AutoExtract(double x1, double y1, double x2, double y2)
+        {
+            int before = DrawingView.characteristics.Count;
+            Ui.Click(form, "barButtonItemAutoExtract");
+            View.ConvPagePtToScreenPt(ref x1, ref y1, View.GetCurrentPage());
+            View.ConvPagePtToScreenPt(ref x2, ref y2, View.GetCurrentPage());
+            Ui.Drag(View, (int)x1, (int)y1, (int)x2, (int)y2);
+            return DrawingView.characteristics.Skip(before).ToArray();
+        }
+
+        /// <summary>Extracts a box over the page rectangle (points) and gives it the value.</summary>
+        private void Extract(string value, double x1, double y1, double x2, double y2)
+        {
+            Ui.Click(form, "barBtnExtract");
+            View.ConvPagePtToScreenPt(ref x1, ref y1, View.GetCurrentPage());
+            View.ConvPagePtToScreenPt(ref x2, ref y2, View.GetCurrentPage());
+            Ui.Drag(View, (int)x1, (int)y1, (int)x2, (int)y2);
+            Ui.Field<Control>(form, "textEditValue").Text = value;
+        }
+
+        private static string Text(BoxCharacteristics[] boxes) => string.Concat(boxes.OrderBy(b => b.Left).Select(b => b.Value));
+
+        [Fact]
+        public void AutoExtract_BoxesTheRecognizedCharactersInsideTheDrag()
+        {
+            Open(TextPdf("auto.pdf", "HELLO", "123"));
+
+            BoxCharacteristics[] hello = AutoExtract(20, 80, 180, 140);
+
+            Assert.Equal("HELLO", Text(hello));
+            Assert.All(hello, b => Assert.True(b.Left >= 20 && b.Right <= 180 && b.Top >= 80 && b.Bottom <= 140 && b.PageNumber == 1));
+            Assert.False(form.IsAutoExtractEnable);
+        }
+
+        [Fact]
+        public void Save_TrainsATraineddataFromBothPages_AndKeepsPaddedBoxFiles_ButNotWithoutBoxes()
+        {
+            Assert.Empty(Dialogs(null, () => Ui.Click(form, "barBtnSave")));
+
+            string pdf = TextPdf("Training Doc.pdf", "HELLO", "123", "W", "4");
+            Open(pdf);
+            Assert.Equal(8, AutoExtract(20, 80, 290, 140).Length);
+            Ui.Click(form, "barBtnNavNext");
+            Ui.Click(form, "barBtnRotateClockwise");
+            Extract("W", 27, 96, 61, 124);
+            Extract("4", 197, 96, 220, 124);
+
+            string trained = Path.Combine(folder, "shop.traineddata");
+            Assert.Equal(new[] { "save", "Training finished." }, Dialogs(trained, () => Ui.Click(form, "barBtnSave")));
+
+            Assert.Equal("HELLO 123", Tesseract(pdf, "shop"));
+            string[] upright = File.ReadAllLines(Path.Combine(work, "BoxFiles", "TrainingDoc.e_0.box"));
+            string[] turned = File.ReadAllLines(Path.Combine(work, "BoxFiles", "TrainingDoc.e_90.box"));
+            Assert.Equal(new[] { "H", "E", "L", "L", "O", "1", "2", "3", "?" }, upright.Select(l => l.Split(' ')[0]));
+            Assert.Equal("? 0 0 0 0 1", upright.Last());
+            Assert.Equal(new[] { "W", "4", "?" }, turned.Select(l => l.Split(' ')[0]));
+            Assert.Equal("? 0 0 0 0 0", turned.Last());
+            Assert.Empty(Directory.GetFiles(work, "TrainingDoc*"));
+        }
+
+        [Fact]
+        public void Reload_AsksAndRebuildsTheSavedBoxes_ForANameWithSpaces()
+        {
+            // Box files as the save writes them: pixels at 300 dpi (300 / 72 per point), page index from 0.
+            Directory.CreateDirectory(Path.Combine(work, "BoxFiles"));
+            File.WriteAllLines(Path.Combine(work, "BoxFiles", "TrainingReload.e_0.box"), new[] { "H 125 250 250 375 0", "? 0 0 0 0 1" });
+            File.WriteAllLines(Path.Combine(work, "BoxFiles", "TrainingReload.e_90.box"), new[] { "? 0 0 0 0 0", "W 250 750 375 1000 1" });
+            string pdf = TextPdf("Training Reload.pdf", "HELLO", "123", "WORLD", "456");
+
+            Assert.Equal("Trainable OCR", Ui.Answer("Yes", () => Open(pdf)));
+
+            BoxCharacteristics h = DrawingView.characteristics.Single(b => b.Value == "H");
+            BoxCharacteristics w = DrawingView.characteristics.Single(b => b.Value == "W");
+            Assert.Equal(new[] { 1, 30, 60, 60, 90 }, new[] { h.PageNumber, h.Left, h.Top, h.Right, h.Bottom });
+            Assert.Equal(new[] { 2, 60, 60, 120, 90 }, new[] { w.PageNumber, w.Left, w.Top, w.Right, w.Bottom });
+            Assert.Equal(Page.Rotate.e_90, w.PageRotation);
+        }
+
+        /// <summary>Runs the action, answering its save dialog with the path and its message boxes with OK; returns what they showed.</summary>
+        private static System.Collections.Generic.List<string> Dialogs(string saveAs, Action action)
+        {
+            var shown = new System.Collections.Generic.List<string>();
+            var timer = new Timer { Interval = 100 };
+            timer.Tick += (s, e) =>
+            {
+                foreach (Form f in Application.OpenForms.Cast<Form>().Where(f => f.Modal).ToList())
+                {
+                    Control[] all = Controls(f).ToArray();
+                    if (f.GetType().Name == "MessageBoxForm")
+                        shown.Add((string)f.GetType().GetField("msgbox_text", System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.NonPublic).GetValue(f));
+                    else
+                    {
+                        shown.Add("save");
+                        all.OfType<ComboBox>().First(c => c.GetType() == typeof(ComboBox) && c.DropDownStyle == ComboBoxStyle.DropDown).Text = saveAs ?? "";
+                    }
+                    all.OfType<Button>().First(b => new[] { "OK", "Save" }.Contains(b.Text.Replace("&", ""))).PerformClick();
+                }
+            };
+            timer.Start();
+            action();
+            timer.Dispose();
+            return shown;
+        }
+
+        private static System.Collections.Generic.IEnumerable<Control> Controls(Control c) =>
+            c.Controls.Cast<Control>().SelectMany(x => new[] { x }.Concat(Controls(x)));
+
+        /// <summary>What tesseract reads on the first page of the PDF with the trained data.</summary>
+        private string Tesseract(string pdf, string language)
+        {
+            string png = Path.Combine(folder, "page");
+            Process.Start(new ProcessStartInfo("pdftoppm", $"-r 300 -png -singlefile -f 1 -l 1 \"{pdf}\" \"{png}\"") { UseShellExecute = false }).WaitForExit();
+            var run = new ProcessStartInfo("tesseract", $"\"{png}.png\" - --tessdata-dir \"{folder}\" -l {language} --oem 0 --psm 7")
+            { UseShellExecute = false, RedirectStandardOutput = true, RedirectStandardError = true };
+            using (Process p = Process.Start(run))
+            {
+                string text = p.StandardOutput.ReadToEnd();
+                p.WaitForExit();
+                return text.Trim();
+            }
+        }
+
+        private class DejaVuResolver : IFontResolver
+        {
+            public FontResolverInfo ResolveTypeface(string familyName, bool bold, bool italic) => new FontResolverInfo("DejaVuSans");
+            public byte[] GetFont(string faceName) => File.ReadAllBytes("/usr/share/fonts/truetype/dejavu/DejaVuSans.ttf");
+        }
+    }
+}
