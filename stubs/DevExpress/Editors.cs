@@ -141,7 +141,18 @@ namespace DevExpress.XtraEditors
 
         public object MenuManager { get; set; }
         public object StyleController { get; set; }
-        public string ErrorText { get { return errors.GetError(this); } set { errors.SetError(this, value ?? ""); } }
+        private string errorText = "";
+
+        public string ErrorText
+        {
+            get { return errorText; }
+            set
+            {
+                errorText = value ?? "";
+                if (errorText.Length == 0) errors.Clear();
+                else errors.SetError(this, errorText);
+            }
+        }
 
         public virtual object EditValue { get { return Text; } set { Text = Convert.ToString(value); } }
 

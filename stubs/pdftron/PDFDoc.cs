@@ -4,6 +4,7 @@
 using System;
 using System.Diagnostics;
 using System.IO;
+using System.Reflection;
 using System.Runtime.InteropServices;
 using PdfSharp.Pdf;
 using PdfSharp.Pdf.IO;
@@ -17,6 +18,9 @@ namespace pdftron.PDF
         internal PdfDocument Document;
         internal byte[] Bytes;
         PdfDocument importCopy;
+        bool pagesChanged;
+
+        static readonly FieldInfo SavedState = typeof(PdfDocument).GetField("_state", BindingFlags.NonPublic | BindingFlags.Instance);
 
         public PDFDoc() { Document = new PdfDocument(); }
 
@@ -52,9 +56,37 @@ namespace pdftron.PDF
         {
             int at = Math.Max(0, Math.Min(where.Index - 1, Document.PageCount));
             Document.Pages.Insert(at, Importable(page));
+            PagesChanged();
         }
 
-        public void PagePushBack(Page page) => Document.Pages.Add(Importable(page));
+        public void PagePushBack(Page page)
+        {
+            Document.Pages.Add(Importable(page));
+            PagesChanged();
+        }
+
+        void PagesChanged()
+        {
+            pagesChanged = true;
+            importCopy?.Dispose();
+            importCopy = null;
+        }
+
+        /// <summary>The file as it stands: the bytes it was read from while its pages are unchanged.</summary>
+        internal byte[] CurrentBytes() => Bytes != null && !pagesChanged ? Bytes : Snapshot();
+
+        /// <summary>
+        /// The document written to memory. PDFsharp writes a document once and then refuses changes;
+        /// the engine goes on working on a saved document, so the state before the save is put back.
+        /// </summary>
+        internal byte[] Snapshot()
+        {
+            object state = SavedState?.GetValue(Document);
+            var ms = new MemoryStream();
+            Document.Save(ms, false);
+            SavedState?.SetValue(Document, state);
+            return ms.ToArray();
+        }
 
         /// <summary>The page itself when it is this document's; else the same page of an import copy
         /// of its document, as PDFsharp imports only from documents opened for import.</summary>
@@ -62,8 +94,7 @@ namespace pdftron.PDF
         {
             PDFDoc owner = page.Doc;
             if (owner == this) return page.PdfPage;
-            if (owner.Bytes == null) throw new PDFNetException("Pages of a document made in memory cannot be inserted into another");
-            if (owner.importCopy == null) owner.importCopy = PdfReader.Open(new MemoryStream(owner.Bytes), PdfDocumentOpenMode.Import);
+            if (owner.importCopy == null) owner.importCopy = PdfReader.Open(new MemoryStream(owner.CurrentBytes()), PdfDocumentOpenMode.Import);
             return owner.importCopy.Pages[page.GetIndex() - 1];
         }
 
@@ -73,11 +104,11 @@ namespace pdftron.PDF
             {
                 if ((flags & SDFDoc.SaveOptions.e_linearized) == 0)
                 {
-                    Document.Save(path);
+                    File.WriteAllBytes(path, Snapshot());
                     return;
                 }
                 string plain = path + ".tmp";
-                Document.Save(plain);
+                File.WriteAllBytes(plain, Snapshot());
                 try { Linearize(plain, path); }
                 finally { File.Delete(plain); }
             }

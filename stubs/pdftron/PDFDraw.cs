@@ -1,6 +1,6 @@
 // Stand-in for the engine's renderer (PDFDraw): pages are rendered by Debian's poppler-utils
-// pdftoppm at the set DPI, from the document's file bytes; BMP and GIF are converted from its PNG
-// through System.Drawing.
+// pdftoppm at the set DPI, from the document's file (PDFDoc.CurrentBytes); BMP and GIF are converted
+// from its PNG through System.Drawing.
 using System;
 using System.Diagnostics;
 using System.Drawing;
@@ -65,13 +65,7 @@ namespace pdftron.PDF
         {
             if (page == null || !page.IsValid() || page.GetIndex() < 1) throw new PDFNetException("Invalid page");
             PDFDoc doc = page.Doc;
-            byte[] bytes = doc.Bytes;
-            if (bytes == null)
-            {
-                var ms = new MemoryStream();
-                doc.Document.Save(ms, false);
-                bytes = ms.ToArray();
-            }
+            byte[] bytes = doc.CurrentBytes();
             string dir = Path.Combine(Path.GetTempPath(), "pdfdraw-" + Guid.NewGuid().ToString("N"));
             Directory.CreateDirectory(dir);
             try

@@ -79,12 +79,19 @@ namespace TrainableOCR.Tests
             Assert.Equal(0, pdf.GetPage(1).GetNumAnnots());
 
             string png = Path.Combine(folder, "scan.png");
-            using (var bmp = new Bitmap(200, 100)) { bmp.SetResolution(96, 96); bmp.Save(png, System.Drawing.Imaging.ImageFormat.Png); }
+            using (var bmp = new Bitmap(200, 100))
+            {
+                using (Graphics g = Graphics.FromImage(bmp)) g.Clear(Color.FromArgb(120, 120, 120));
+                bmp.Save(png, System.Drawing.Imaging.ImageFormat.Png);
+            }
             PDFDoc image = Open(png);
 
             Assert.True(File.Exists(Path.Combine(folder, "scan.pdf")));
             Assert.Equal(1, image.GetPageCount());
-            Assert.Equal(150, image.GetPage(1).GetMediaBox().Width(), 1);
+            Assert.Equal(150, image.GetPage(1).GetMediaBox().Width(), 1);   // 200 px at 96 dpi
+            using (var draw = new PDFDraw())
+            using (Bitmap page = draw.GetBitmap(image.GetPage(1)))
+                Assert.Equal(120, page.GetPixel(page.Width / 2, page.Height / 2).R, 2.0);
             Assert.Equal(new[] { "two.pdf", "scan.pdf" }, views.GetAllOpenedDrawingTabNames());
         }
 

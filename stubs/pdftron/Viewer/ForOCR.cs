@@ -20,12 +20,16 @@ namespace pdftron.PDF
 
         public void Unlock() { }
 
+        /// <summary>A page's boxes or annotations changed: renders take the document as it now stands.</summary>
+        internal void PageChanged() => PagesChanged();
+
         /// <summary>A new page of the given media box, not yet in the page sequence (PagePushBack adds it).</summary>
         public Page PageCreate(Rect media_box)
         {
-            var page = new PdfPage(Document);
-            page.MediaBox = new PdfRectangle(new XPoint(media_box.x1, media_box.y1), new XPoint(media_box.x2, media_box.y2));
-            return new Page(page, this);
+            var page = new Page(new PdfPage(Document), this);
+            Obj box = page.GetSDFObj().PutArray("MediaBox");
+            box.PushBackNumber(media_box.x1); box.PushBackNumber(media_box.y1); box.PushBackNumber(media_box.x2); box.PushBackNumber(media_box.y2);
+            return page;
         }
 
         public unsafe PDFDocViewPrefs GetViewPrefs() => new PDFDocViewPrefs(Document.Internals.Catalog, this);
@@ -54,6 +58,7 @@ namespace pdftron.PDF
         {
             Obj a = GetSDFObj().PutArray("CropBox");
             a.PushBackNumber(box.x1); a.PushBackNumber(box.y1); a.PushBackNumber(box.x2); a.PushBackNumber(box.y2);
+            Doc.PageChanged();
         }
 
         public Obj GetAnnots() => GetSDFObj().FindObj("Annots");
@@ -70,7 +75,11 @@ namespace pdftron.PDF
             return array;
         }
 
-        public void AnnotRemove(int index) => AnnotArray(false).Elements.RemoveAt(index);
+        public void AnnotRemove(int index)
+        {
+            AnnotArray(false).Elements.RemoveAt(index);
+            Doc.PageChanged();
+        }
 
         public void AnnotRemove(Annot annot)
         {
@@ -79,6 +88,7 @@ namespace pdftron.PDF
             if (array == null || target == null) return;
             for (int i = array.Elements.Count - 1; i >= 0; i--)
                 if (ReferenceEquals(Obj.Resolve(array.Elements[i], Doc), target)) array.Elements.RemoveAt(i);
+            Doc.PageChanged();
         }
 
         /// <summary>Puts the annotation first in the page's list (drawn under the others).</summary>
@@ -92,6 +102,7 @@ namespace pdftron.PDF
             var dict = (PdfDictionary)annot.GetSDFObj().Item;
             if (dict.Reference == null) Doc.Document.Internals.AddObject(dict);
             dict.Elements["/P"] = PdfPage.Reference ?? (PdfItem)PdfPage;
+            Doc.PageChanged();
             return dict.Reference;
         }
     }
@@ -209,10 +220,11 @@ namespace pdftron.PDF
 
         public void WritePlacedElement(Element element)
         {
-            double top = page.MediaBox.Y2 - (element.Y + element.Height);
+            // XGraphics measures from the top of the page as it sizes it; page space measures from the bottom.
+            double top = graphics.PageSize.Height - (element.Y + element.Height);
             using (var ms = new MemoryStream(element.Image.Png))
             using (XImage image = XImage.FromStream(ms))
-                graphics.DrawImage(image, element.X - page.MediaBox.X1, top, element.Width, element.Height);
+                graphics.DrawImage(image, element.X, top, element.Width, element.Height);
         }
 
         public void End()
