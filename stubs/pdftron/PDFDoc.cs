@@ -24,8 +24,11 @@ namespace pdftron.PDF
 
         public PDFDoc() { Document = new PdfDocument(); }
 
+        internal string FilePath = "";
+        public string GetFileName() => FilePath;
         public PDFDoc(string filepath)
         {
+            FilePath = filepath;
             try
             {
                 Bytes = File.ReadAllBytes(filepath);
@@ -100,6 +103,7 @@ namespace pdftron.PDF
 
         public void Save(string path, SDFDoc.SaveOptions flags)
         {
+            FilePath = path;
             try
             {
                 if ((flags & SDFDoc.SaveOptions.e_linearized) == 0)

@@ -13,7 +13,7 @@ namespace pdftron.PDF
 {
     public partial class PDFDraw
     {
-        sealed class Settings { internal double Dpi = 92; internal bool DrawAnnotations = true; }
+        sealed class Settings { internal double Dpi = 92; internal bool DrawAnnotations = true; internal bool CropBox = true; }
 
         public unsafe PDFDraw() { mp_imp = Handles.New<nortezo.PDF.PDFDraw>(new Settings()); }
 
@@ -22,6 +22,12 @@ namespace pdftron.PDF
         unsafe Settings Options => (Settings)Handles.Get(mp_imp);
 
         public void SetDPI(double dpi) { Options.Dpi = dpi; }
+
+        /// <summary>pdftoppm's anti-aliasing is its own; the flags are taken as given.</summary>
+        public void SetImageSmoothing(bool smoothing_enabled = true, bool hq_image_resampling = false) { }
+
+        /// <summary>The box to render: the crop box (the default) or the media box.</summary>
+        public void SetPageBox(Page.Box region) { Options.CropBox = region != Page.Box.e_media; }
 
         public void SetDrawAnnotations([System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)] bool render_annots)
         {
@@ -73,8 +79,8 @@ namespace pdftron.PDF
                 string src = Path.Combine(dir, "in.pdf");
                 File.WriteAllBytes(src, bytes);
                 string args = string.Format(System.Globalization.CultureInfo.InvariantCulture,
-                    "-f {0} -l {0} -r {1} -singlefile {2}{3} \"{4}\" \"{5}\"", page.GetIndex(), Options.Dpi, device,
-                    Options.DrawAnnotations ? "" : " -hide-annotations", src, Path.Combine(dir, "out"));
+                    "-f {0} -l {0} -r {1}{6} -singlefile {2}{3} \"{4}\" \"{5}\"", page.GetIndex(), Options.Dpi, device,
+                    Options.DrawAnnotations ? "" : " -hide-annotations", src, Path.Combine(dir, "out"), Options.CropBox ? " -cropbox" : "");
                 var info = new ProcessStartInfo("pdftoppm", args) { UseShellExecute = false, RedirectStandardError = true, CreateNoWindow = true };
                 using (Process p = Process.Start(info))
                 {

@@ -40,6 +40,10 @@ namespace pdftron.PDF
         public Rect GetBox(Box type)
         {
             string[] keys = { "MediaBox", "CropBox", "BleedBox", "TrimBox", "ArtBox" };
+            if (PdfPage.Elements["/" + keys[(int)type]] is PdfRectangle pr)
+            {
+                var rr = new Rect(pr.X1, pr.Y1, pr.X2, pr.Y2); rr.Normalize(); return rr;
+            }
             Obj box = GetSDFObj().FindObj(keys[(int)type]);
             if (box != null && box.IsArray() && box.Size() >= 4)
             {
@@ -64,7 +68,7 @@ namespace pdftron.PDF
             return (Rotate)((degrees % 360 + 360) % 360 / 90);
         }
 
-        public void SetRotation(Rotate angle) => GetSDFObj().PutNumber("Rotate", (int)angle * 90);
+        public void SetRotation(Rotate angle) { GetSDFObj().PutNumber("Rotate", (int)angle * 90); Doc.PageChanged(); }
 
         public double GetUserUnitSize()
         {

@@ -155,7 +155,7 @@ namespace TrainableOCR.Tests
         }
 
         /// <summary>Runs the action, answering its save dialog with the path and its message boxes with OK; returns what they showed.</summary>
-        private static System.Collections.Generic.List<string> Dialogs(string saveAs, Action action)
+        private static System.Collections.Generic.List<string> Dialogs(string saveAs, System.Action action)
         {
             var shown = new System.Collections.Generic.List<string>();
             var timer = new Timer { Interval = 100 };
