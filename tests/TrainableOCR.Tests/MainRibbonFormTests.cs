@@ -13,30 +13,13 @@ using Point = System.Drawing.Point;
 namespace TrainableOCR.Tests
 {
     /// <summary>The jobs of the OCR trainer, driven through its main form as the program joins it.</summary>
-    public class MainRibbonFormTests : IDisposable
+    public class MainRibbonFormTests : FormTests
     {
-        private readonly string folder = Path.Combine(Path.GetTempPath(), "ocrtests-" + Guid.NewGuid().ToString("N"));
-        private readonly MainRibbonForm form;
-        private readonly Drawing drawing;
         private readonly MultiDrawingView views;
 
         public MainRibbonFormTests()
         {
-            Directory.CreateDirectory(folder);
-            DrawingView.characteristics.Clear();
-            form = new MainRibbonForm { WindowState = FormWindowState.Normal, Size = new Size(1100, 800) };
-            form.Show();
-            Ui.Pump();
-            drawing = Ui.Field<Drawing>(form, "drawing");
             views = Ui.Field<MultiDrawingView>(form, "multiDrawingView");
-        }
-
-        public void Dispose()
-        {
-            form.Close();
-            form.Dispose();
-            DrawingView.characteristics.Clear();
-            Directory.Delete(folder, true);
         }
 
         /// <summary>What openDrawing does with each file the open dialog gives.</summary>

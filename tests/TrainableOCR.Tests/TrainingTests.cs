@@ -13,29 +13,13 @@ using Xunit;
 namespace TrainableOCR.Tests
 {
     /// <summary>The training jobs (save a .traineddata, auto extract, reload box files) through the main form, with tesseract.</summary>
-    public class TrainingTests : IDisposable
+    public class TrainingTests : FormTests
     {
         private static readonly string work = Path.Combine(IXControls.IXPaths.GetApplicationDataFolder(), "TrainableOCR");
-        private readonly string folder = Path.Combine(Path.GetTempPath(), "ocrtraining-" + Guid.NewGuid().ToString("N"));
-        private readonly MainRibbonForm form;
-        private readonly Drawing drawing;
 
-        public TrainingTests()
+        public override void Dispose()
         {
-            Directory.CreateDirectory(folder);
-            DrawingView.characteristics.Clear();
-            form = new MainRibbonForm { WindowState = FormWindowState.Normal, Size = new Size(1100, 800) };
-            form.Show();
-            Ui.Pump();
-            drawing = Ui.Field<Drawing>(form, "drawing");
-        }
-
-        public void Dispose()
-        {
-            form.Close();
-            form.Dispose();
-            DrawingView.characteristics.Clear();
-            Directory.Delete(folder, true);
+            base.Dispose();
             if (Directory.Exists(Path.Combine(work, "BoxFiles")))
                 foreach (string box in Directory.GetFiles(Path.Combine(work, "BoxFiles"), "Training*"))
                     File.Delete(box);

@@ -10,6 +10,32 @@ using PdfSharp.Pdf.Annotations;
 
 namespace TrainableOCR.Tests
 {
+    /// <summary>The main form as the program shows it, on a fresh list of boxes, with a scratch folder.</summary>
+    public abstract class FormTests : IDisposable
+    {
+        protected readonly string folder = Path.Combine(Path.GetTempPath(), "ocrtests-" + Guid.NewGuid().ToString("N"));
+        protected readonly MainRibbonForm form;
+        private protected readonly Drawing drawing;
+
+        protected FormTests()
+        {
+            Directory.CreateDirectory(folder);
+            DrawingView.characteristics.Clear();
+            form = new MainRibbonForm { WindowState = FormWindowState.Normal, Size = new System.Drawing.Size(1100, 800) };
+            form.Show();
+            Ui.Pump();
+            drawing = Ui.Field<Drawing>(form, "drawing");
+        }
+
+        public virtual void Dispose()
+        {
+            form.Close();
+            form.Dispose();
+            DrawingView.characteristics.Clear();
+            Directory.Delete(folder, true);
+        }
+    }
+
     /// <summary>Drives the program's form as a user would: handlers, mouse and keys, answers to its questions.</summary>
     internal static class Ui
     {
