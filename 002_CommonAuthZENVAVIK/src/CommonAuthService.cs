@@ -4,6 +4,7 @@ using Newtonsoft.Json;
 using System;
 using System.Collections.Generic;
 using System.Configuration;
+using System.Diagnostics;
 using System.Drawing;
 using System.IO;
 using System.Linq;
@@ -63,7 +64,7 @@ namespace CommonAuth
         public static async Task<IAuthCredentials> LoginAsync(IAuthSettings settings)
         {
             using (var service = new CommonAuthService(settings))
-                return await service.LoginAsync();
+                return await service.LoginAsync().ConfigureAwait(false);
         }
 
         public static async Task<bool> LogoutAsync(IAuthSettings settings)
@@ -74,21 +75,22 @@ namespace CommonAuth
 
         /// <summary>
         /// Shows the sign-in page; the tokens it leaves in its cookie are refreshed once, which
-        /// gives their expiry and the user's claims. Closing the window gives UserCanceled.
+        /// gives their expiry and the user's claims. Closing the window gives UserCanceled. The window's
+        /// log goes to the trace listeners.
         /// </summary>
         public async Task<IAuthCredentials> LoginAsync()
         {
-            ZENVAVIKResults results;
+            bool signedIn;
             using (LoginForm form = CreateLoginForm($"https://{m_Settings.AuthorizationHostUrl}/login", false))
             {
-                if (form.ShowDialog() == DialogResult.OK)
-                {
+                signedIn = form.ShowDialog() == DialogResult.OK;
+                Trace.Write(form.LogText);
+                if (signedIn)
                     UseTokens(form.AccessToken, form.RefreshToken);
-                    results = await RefreshAsync();
-                }
-                else
-                    results = new ZENVAVIKResults { StatusCode = StatusCode.Canceled };
             }
+            // The refresh runs on the thread pool and does not come back to this thread, which a
+            // caller may block while it waits for the task (ComAuthFactory.LoginStatic does).
+            ZENVAVIKResults results = signedIn ? await Task.Run(RefreshAsync).ConfigureAwait(false) : new ZENVAVIKResults { StatusCode = StatusCode.Canceled };
             return ToCredentials(results);
         }
 

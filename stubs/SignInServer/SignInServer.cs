@@ -1,6 +1,7 @@
 // Stand-in for the sign-in service: a small HTTP server on 127.0.0.1 that signs in users, issues and
 // refreshes RS256-signed ID tokens with its own key, publishes that key at /jwks and serves each
-// user's permissions at /v1/ccs/users/{user_id}. It does not rebuild the real service.
+// user's permissions at /v1/ccs/users/{user_id}. Its browser pages /login and /v2/logout sign the first
+// user in and out through a cookie. It does not rebuild the real service.
 using Microsoft.IdentityModel.Tokens;
 using Newtonsoft.Json;
 using Newtonsoft.Json.Linq;
@@ -87,6 +88,8 @@ namespace SignInServer
                     (status, answer) = Refresh(JObject.Parse(body));
                 else if (path.StartsWith("/v1/ccs/users/"))
                     (status, answer) = Permissions(path.Substring("/v1/ccs/users/".Length), request.Headers["Authorization"]);
+                else if (path == "/login" || path == "/v2/logout")
+                    (status, answer) = Page(path == "/login", request, context.Response);
                 else
                     (status, answer) = (404, Error("NOT_FOUND"));
             }
@@ -144,6 +147,36 @@ namespace SignInServer
                 user = m_Users.First(u => u.Id == userId);
             return (200, new { id = user.Id, email = user.Email, authUserId = user.Id, status = "active", permissions = user.Permissions, features = new string[0], modules = new string[0] });
         }
+
+        /// <summary>
+        /// The sign-in page: /login signs the first user in and leaves the tokens in the cookie, as
+        /// escaped JSON; /v2/logout revokes the cookie's refresh token and expires the cookie. Both
+        /// redirect to returnUrl.
+        /// </summary>
+        private (int, object) Page(bool login, HttpListenerRequest request, HttpListenerResponse response)
+        {
+            string cookie;
+            if (login)
+            {
+                User user;
+                lock (m_Users)
+                    user = m_Users.First();
+                string tokens = JsonConvert.SerializeObject(new { accessToken = IssueToken(user), refreshToken = NewRefreshToken(user) });
+                cookie = $"{AuthCookie}={Uri.EscapeDataString(tokens)}; Path=/; Max-Age={30 * 24 * 3600}";
+            }
+            else
+            {
+                Cookie old = request.Cookies.Cast<Cookie>().FirstOrDefault(c => c.Name == AuthCookie);
+                if (old != null)
+                    m_RefreshTokens.TryRemove((string)JObject.Parse(Uri.UnescapeDataString(old.Value))["refreshToken"], out User _);
+                cookie = $"{AuthCookie}=; Path=/; Expires=Thu, 01 Jan 1970 00:00:00 GMT";
+            }
+            response.AppendHeader("Set-Cookie", cookie);
+            response.AppendHeader("Location", request.QueryString["returnUrl"]);
+            return (302, new { });
+        }
+
+        private const string AuthCookie = "DALDEVELAuth";
 
         private string NewRefreshToken(User user)
         {

@@ -19,19 +19,19 @@ namespace CommonAuth.Tests
         }
 
         [Fact]
-        public async Task RefreshGetsNewTokensClaimsAndPermissions()
+        public async Task LoginThroughTheSignInWindowGetsClaimsAndPermissionsAndLogoutRevokesTheTokens()
         {
-            ZENVAVIKAuth signedIn = await SignInFixture.SignInAsync();
+            string[] r = IsolatedComAuthService.Create().Login();
 
-            string[] r = IsolatedComAuthService.Create().RefreshTokens(signedIn.AccessToken, signedIn.RefreshToken);
+            Assert.Equal(new[] { "False", "True" }, new[] { r[0], r[1] });
+            Assert.True(DateTime.Parse(r[3]) > DateTime.Now.AddMinutes(55));
+            Assert.Equal(SignInFixture.Email, r[4]);
+            Assert.Contains("docs.write", r[5]);
+            Assert.Equal(r[5], r[6]);
+            Assert.Equal("evnonex-local", r[7]);
 
-            Assert.Equal("True", r[0]);
-            Assert.NotEqual(signedIn.AccessToken, r[1]);
-            Assert.True(DateTime.Parse(r[2]) > DateTime.Now.AddMinutes(55));
-            Assert.Equal(SignInFixture.Email, r[3]);
-            Assert.Contains("docs.write", r[4]);
-            Assert.Equal(r[4], r[5]);
-            Assert.Equal("evnonex-local", r[6]);
+            Assert.True(IsolatedComAuthService.Create().Logout());
+            Assert.False(await new ZENVAVIKAuth(SignInFixture.Config()).RefreshAccessToken(r[2]));
         }
 
         [Fact]
@@ -50,10 +50,14 @@ namespace CommonAuth.Tests
         }
 
         [Fact]
-        public void LoginAndLogoutWithoutTheBrowserPageEndCanceled()
+        public void LoginStaticAndLogoutStaticDoNotHang()
         {
-            Assert.Equal(new object[] { true, false }, IsolatedComAuthService.Create().LoginOrLogout(false));
-            Assert.Equal(new object[] { false }, IsolatedComAuthService.Create().LoginOrLogout(true));
+            IComAuthSettings settings = ComAuthFactory.CreateAuthSettings();
+            ComAuthFactory.CreateAuthServiceWithSettings(settings);
+
+            Task<bool[]> run = Task.Run(() => new[] { ComAuthFactory.LoginStatic(settings).IsLoggedIn, ComAuthFactory.LogoutStatic(settings) });
+            Assert.True(run.Wait(TimeSpan.FromSeconds(30)));
+            Assert.Equal(new[] { true, true }, run.Result);
         }
 
         [Fact]

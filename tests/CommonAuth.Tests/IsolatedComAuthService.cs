@@ -1,7 +1,5 @@
 using EvnoNex.CommonAuth;
 using System;
-using System.Reflection;
-using System.Windows.Forms;
 
 namespace CommonAuth.Tests
 {
@@ -26,45 +24,16 @@ namespace CommonAuth.Tests
         }
 
         /// <summary>
-        /// Hands the tokens of a sign-in to the service, where LoginForm hands over those of the
-        /// browser page (which does not run here), then refreshes them.
+        /// Signs in through the sign-in window, whose browser is the stand-in, and gives the
+        /// credentials and what is stored.
         /// </summary>
-        public string[] RefreshTokens(string accessToken, string refreshToken)
+        public string[] Login()
         {
-            var service = (CommonAuthService)typeof(ComAuthService).GetField("_authService", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(m_Auth);
-            service.UseTokens(accessToken, refreshToken);
-            IComAuthCredentials credentials = m_Auth.RefreshTokenAsync();
-            return new[] { credentials.IsLoggedIn.ToString(), credentials.AccessToken, credentials.AccessTokenExpiration.ToString("o"),
+            IComAuthCredentials credentials = m_Auth.LoginAsync();
+            return new[] { credentials.UserCanceled.ToString(), credentials.IsLoggedIn.ToString(), credentials.RefreshToken, credentials.AccessTokenExpiration.ToString("o"),
                 (string)credentials.GetClaim("Email"), m_Auth.PermissionsJson, m_Auth.GetPermissionsFromDisk(), m_Auth.GetAudience() };
         }
 
-        /// <summary>
-        /// The sign-in window cannot load its page here; it is closed as a user would close it.
-        /// </summary>
-        public object[] LoginOrLogout(bool logout)
-        {
-            Application.ThreadException += (s, e) => { };
-            using (new System.Threading.Timer(_ => CloseOpenForms(), null, 500, 500))
-            {
-                if (logout)
-                    return new object[] { m_Auth.LogoutAsync() };
-                IComAuthCredentials credentials = m_Auth.LoginAsync();
-                return new object[] { credentials.UserCanceled, credentials.IsLoggedIn };
-            }
-        }
-
-        private static void CloseOpenForms()
-        {
-            try
-            {
-                foreach (Form form in Application.OpenForms)
-                    if (form.IsHandleCreated)
-                        form.BeginInvoke(new Action(form.Close));
-            }
-            catch (InvalidOperationException)
-            {
-                // The list changed while it was read; the next tick tries again.
-            }
-        }
+        public bool Logout() => m_Auth.LogoutAsync();
     }
 }
