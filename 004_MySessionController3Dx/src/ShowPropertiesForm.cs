@@ -33,7 +33,9 @@ namespace MySessionController3Dx
             _spdscef = new SPdscef(this);
 
             var cefHelper = MyCefHelper.GetInstance();
-            cefHelper.RelayMessage += (sender, e) => _spdscef.sendString(e);
+            EventHandler<string> relayMessage = (sender, e) => _spdscef.sendString(e);
+            cefHelper.RelayMessage += relayMessage;
+            FormClosed += (sender, e) => cefHelper.RelayMessage -= relayMessage;
             cefHelper.InitBrowser(path, _DSCEF, null, pCef.Handle.ToInt64());
         }
 

@@ -11,14 +11,16 @@ namespace SolidWorks.Interop.swcefcomwrapper
     {
         readonly List<Cookie> _cookies = new List<Cookie>();
 
-        /// <summary>Stores the cookie for the URL; one without a domain takes the URL's host. A cookie of the same
-        /// name, domain and path is replaced.</summary>
+        /// <summary>Stores the cookie for the URL; one without a domain takes the URL's host, and a path that does not
+        /// begin with '/' becomes '/', as a browser keeps it. A cookie of the same name, domain and path is replaced.</summary>
         public void SetUrlCookies(string url, Cookie cookie)
         {
             if (cookie == null)
                 return;
             if (string.IsNullOrEmpty(cookie.Domain))
                 cookie.Domain = new Uri(url).Host;
+            if (!cookie.Path.StartsWith("/"))
+                cookie.Path = "/";
             lock (_cookies)
             {
                 _cookies.RemoveAll(c => c.Name == cookie.Name && c.Domain == cookie.Domain && c.Path == cookie.Path);

@@ -1,4 +1,5 @@
 using System;
+using System.Collections.Generic;
 using System.IO;
 using System.Linq;
 using CefHelper;
@@ -155,19 +156,24 @@ namespace MySessionController3Dx.Tests
         }
 
         [Fact]
-        public void ShowProperties_OpensThePropertiesPage_UntilThePageClosesIt()
+        public void ShowProperties_OpensThePropertiesPage_UntilThePageClosesIt_EachTimeInASession()
         {
             OpenWithProject();
-            SWCEFComBrowser properties = null;
-            Host.WhenBrowserOpens(page =>
+            var closed = new List<SWCEFComBrowser>();
+            for (int i = 0; i < 2; i++)
             {
-                properties = page;
-                page.SendString("{\"operation\":\"onClose\",\"operationVersion\":\"1.0\"}");
-            });
+                // A page message that throws ends the dialog's loop through the plug-in's catch: such a page is not counted.
+                Host.WhenBrowserOpens(page =>
+                {
+                    page.SendString("{\"operation\":\"onClose\",\"operationVersion\":\"1.0\"}");
+                    closed.Add(page);
+                });
 
-            _host.Page("{\"operation\":\"showProperties\",\"operationVersion\":\"1.0\"}");
+                _host.Page("{\"operation\":\"showProperties\",\"operationVersion\":\"1.0\"}");
+            }
 
-            Assert.Equal(Host.Space + "/webapps/EditPropWintop/EditPropWintop.html?addinmode=catiav5&readonly=false&tenant=R1", properties.URL);
+            Assert.Equal(2, closed.Count);
+            Assert.All(closed, page => Assert.Equal(Host.Space + "/webapps/EditPropWintop/EditPropWintop.html?addinmode=catiav5&readonly=false&tenant=R1", page.URL));
         }
 
         [Fact]

@@ -1,22 +1,20 @@
 using System;
 using System.Collections.Generic;
 using System.IO;
-using System.Net;
 using _3DExperience;
-using CefHelper;
-using Newtonsoft.Json;
 
 namespace Platform.Tests
 {
     /// <summary>
     /// The connector as the inspection host hands it in: it knows the files the host has open (by full path) and
-    /// hands on the browser's cookies. The members the platform calls do not use throw.
+    /// holds the browser's cookies. The members the platform calls and the session plug-in's pageReady do not use throw.
     /// </summary>
     public class HostConnector : IInspectionPowerByConnector
     {
         public readonly Dictionary<string, PlatformFileInfo> Files = new Dictionary<string, PlatformFileInfo>();
 
-        public ICookieHelper CookieVisitor { get; set; } = new BrowserCookies();
+        /// <summary>The browser's cookies, as the session plug-in hands them over (its CookieHelper).</summary>
+        public ICookieHelper CookieVisitor { get; set; }
         public string BaseMyInspectionWorkDirectory { get; set; }
 
         /// <summary>A file the host does not know is not on the server.</summary>
@@ -27,33 +25,20 @@ namespace Platform.Tests
                 : new PlatformFileInfoClass { FilePath = Path.Combine(directory, fileName), ExistsOnServer = false };
         }
 
-        /// <summary>The browser's cookies (the jar of the browser helper), keyed by domain and name.</summary>
-        public class BrowserCookies : ICookieHelper
-        {
-            public Dictionary<string, Cookie> getAllCookies()
-            {
-                var cookies = new Dictionary<string, Cookie>();
-                foreach (string json in (string[])MyCefHelper.GetInstance().GetCookiesMgr().GetAllCookiesSync())
-                {
-                    var c = JsonConvert.DeserializeObject<CookieJson.Rootobject>(json);
-                    cookies[c.domain + "|" + c.name] = new Cookie(c.name, c.value, c.path, c.domain);
-                }
-                return cookies;
-            }
-        }
+        /// <summary>The host passes the page's message on as its command.</summary>
+        public string MessageFromCEF(string message) => message;
+        public bool IsConnected() => true;
+        public string GetFlushSessionObjectsScript(bool clearDictionary) => "{}";
 
         public LoginResponseInfo Init(int port, string logTargetDir, string serverURL, string platformID) => throw new NotImplementedException();
         public bool Reserve(string fileName, string dirName) => throw new NotImplementedException();
         public bool UnReserve(string fileName, string dirName) => throw new NotImplementedException();
         public FileCheckoutInfo CheckoutExpand(string phIDToDownload, string fileCheckoutDir) => throw new NotImplementedException();
         public FileCheckoutInfo CheckoutDownload(FileCheckoutInfo expandCheckoutInfo) => throw new NotImplementedException();
-        public bool IsConnected() => throw new NotImplementedException();
         public bool Logout() => throw new NotImplementedException();
         public bool ChangeSettings(string securityContextName, string locale) => throw new NotImplementedException();
         public FileLockInfo GetParentFileLockedBy(string fileName, string directory, bool updateFromServer) => throw new NotImplementedException();
-        public string MessageFromCEF(string message) => throw new NotImplementedException();
         public string GetInitMySessionScript() => throw new NotImplementedException();
-        public string GetFlushSessionObjectsScript(bool clearDictionary) => throw new NotImplementedException();
         public string GetSendContentToMySessionScript(string filePath, string sourcePHID, PlatformFileInfo[] SWDependentFiles, PlatformFileInfo[] SWExportedFiles, bool isModifiedLocally, out bool blowModifications) => throw new NotImplementedException();
         public bool GetUpdateMySessionScript(string filePath, string[] dependentFilePaths, string[] exportedFilePaths, bool updateFromServer, bool updateChildren, out string[] scripts) => throw new NotImplementedException();
         public string SelectedObjectPath() => throw new NotImplementedException();

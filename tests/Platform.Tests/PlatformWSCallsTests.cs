@@ -1,5 +1,6 @@
 using System;
 using System.IO;
+using System.Linq;
 using System.Net;
 using System.Net.Http;
 using System.Net.Sockets;
@@ -7,16 +8,22 @@ using System.Threading.Tasks;
 using _3DExperience;
 using CefHelper;
 using Microsoft.Win32;
+using MySessionController3Dx;
+using SolidWorks.Interop.swcefcomwrapper;
 using WebService3DX;
 using Xunit;
 using Server = PlatformServer.PlatformServer;
 
 namespace Platform.Tests
 {
-    /// <summary>The stand-in platform on a free port, signed in as alice through the browser's cookie jar.</summary>
+    /// <summary>
+    /// The stand-in platform on a free port, signed in as alice through the browser's cookie jar; SignedIn holds the
+    /// session cookie as the session plug-in hands the jar's cookies over.
+    /// </summary>
     public class PlatformFixture : IDisposable
     {
         public readonly Server Server;
+        public readonly CookieHelper SignedIn = new CookieHelper { _CookieVisitor = new CookieVisitor() };
         public readonly string SpaceUrl;
         public readonly string Work = Path.Combine(Path.GetTempPath(), "platform-tests-" + Guid.NewGuid().ToString("N"));
 
@@ -32,6 +39,7 @@ namespace Platform.Tests
             Server.Start();
             SpaceUrl = Server.BaseUrl.TrimEnd('/');
             MyCefHelper.GetInstance().GetCookiesMgr().SetUrlCookies(Server.BaseUrl, new Cookie(Server.SessionCookie, session, "/", "127.0.0.1"));
+            SignedIn._CookieVisitor.Visit(Server.SessionCookie, session, "/", "127.0.0.1");
             Directory.CreateDirectory(Work);
         }
 
@@ -52,6 +60,7 @@ namespace Platform.Tests
         public PlatformWSCallsTests(PlatformFixture platform)
         {
             m_Platform = platform;
+            m_Connector.CookieVisitor = platform.SignedIn;
         }
 
         string Write(string name, string text)
@@ -111,6 +120,30 @@ namespace Platform.Tests
             Assert.True(reserved.IsLocked);
             Assert.Equal("alice", reserved.LockedBy);
             Assert.False(released.IsLocked);
+        }
+
+        [Fact]
+        public void The_cookies_the_session_plugin_hands_over_at_pageReady_carry_document_info_and_reserve()
+        {
+            string id = Upload(Write("handed.ixprj", "project"));
+            using (RegistryKey key = Registry.CurrentUser.CreateSubKey(@"Software\Tellenix Systemes\SolidWorks Inspection PDM\Servers\3DEXPERIENCE"))
+            {
+                key.SetValue("PassportURL", "https://r1-eu1-iam.example.com");
+                key.SetValue("Cas", "CASTGC=TGC-42-abc");
+                key.SetValue("TenantId", "R1");
+                key.SetValue("Tenant", "R1");
+                key.SetValue("Cluster", "");
+                key.SetValue("SubCluster", "");
+            }
+            var host = new HostConnector { BaseMyInspectionWorkDirectory = m_Platform.Work };
+            var session = new MySessionControllerEvent();
+            session.InitMySessionBrowser(m_Platform.SpaceUrl, "");
+            session.ConnectBrowser(m_Platform.SpaceUrl + "/connect", Tenant, "alice", "https://r1-eu1-iam.example.com", host);
+            SWCEFComBrowser.Browsers.Last().SendString("pageReady");
+
+            m_Calls.setReserve(id, m_Platform.SpaceUrl, host, true);
+
+            Assert.Equal("alice", Info(id).LockedBy);
         }
 
         [Fact]
