@@ -33,13 +33,14 @@ namespace CyviRel.DocUtils
 		public ObjectFile File { get; set; }
 
 		/// <summary>
-		/// The file's content, downloaded from the vault on first use.
+		/// The file's content, downloaded from the vault on first use (and again once closed),
+		/// rewound for each reader.
 		/// </summary>
 		protected Stream DownloadStream
 		{
 			get
 			{
-				if (_downloadStream == null && Vault != null && File != null)
+				if ((_downloadStream == null || !_downloadStream.CanSeek) && Vault != null && File != null)
 				{
 					string tmpPath = Path.GetTempFileName();
 					try
@@ -52,6 +53,8 @@ namespace CyviRel.DocUtils
 						System.IO.File.Delete(tmpPath);
 					}
 				}
+				if (_downloadStream != null)
+					_downloadStream.Seek(0, SeekOrigin.Begin);
 				return _downloadStream;
 			}
 		}

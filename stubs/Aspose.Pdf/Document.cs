@@ -1,6 +1,6 @@
-// Stand-in for Aspose.Pdf's Document, over PDFsharp 6.2.4 (pages, actions, encryption, saving) and PdfPig 0.1.16 (reading text): the members 011 calls.
+// Stand-in for Aspose.Pdf's Document, over PDFsharp 6.2.4 (pages, actions, encryption, saving), PdfPig 0.1.16 (reading text) and Debian's qpdf (decrypting, linearizing): the members 011 calls.
 using System;
-using System.Collections.Generic;
+using System.Diagnostics;
 using System.IO;
 using System.Linq;
 using Aspose.Pdf.Annotations;
@@ -18,15 +18,10 @@ namespace Aspose.Pdf
 
     public partial class Document : IDisposable
     {
-        /// <summary>
-        /// Owner passwords this process encrypted with, so that the documents it wrote can be opened
-        /// again for changes (PDFsharp asks the owner password for that).
-        /// </summary>
-        static readonly List<string> OwnerPasswords = new List<string>();
-
         internal PdfSharp.Pdf.PdfDocument Pdf;
         PigDocument _pig;
         GoToAction _openAction;
+        bool _linearize;
 
         public Document()
         {
@@ -95,22 +90,24 @@ namespace Aspose.Pdf
         }
 
         /// <summary>
-        /// Stand-in: PDFsharp cannot linearize, so this only compresses the content streams.
+        /// Compresses the content streams; Save then writes the file linearized (through qpdf).
         /// </summary>
         public void Optimize()
         {
             Pdf.Options.NoCompression = false;
             Pdf.Options.CompressContentStreams = true;
+            _linearize = true;
         }
 
+        /// <summary>
+        /// AES-256; AllowScreenReaders is not written: PDFsharp sets that right (bit 10 of /P) in
+        /// every file it encrypts, as PDF 2.0 requires for AES-256.
+        /// </summary>
         public void Encrypt(string userPassword, string ownerPassword, DocumentPrivilege privileges, CryptoAlgorithm cryptoAlgorithm, bool usePdf20)
         {
             SetEncryption(Pdf, userPassword, ownerPassword, privileges.AllowAssembly, privileges.AllowCopy,
                 privileges.AllowPrint || privileges.AllowDegradedPrinting, privileges.AllowPrint, privileges.AllowFillIn,
                 privileges.AllowModifyAnnotations, privileges.AllowModifyContents);
-            lock (OwnerPasswords)
-                if (!OwnerPasswords.Contains(ownerPassword))
-                    OwnerPasswords.Add(ownerPassword);
         }
 
         static void SetEncryption(PdfSharp.Pdf.PdfDocument pdf, string userPassword, string ownerPassword, bool assemble, bool copy,
@@ -141,11 +138,12 @@ namespace Aspose.Pdf
         }
 
         /// <summary>
-        /// Writes the document; it is then read back in, so that it stays usable after saving.
+        /// Writes the document, linearized after Optimize; it is then read back in, so that it
+        /// stays usable after saving.
         /// </summary>
         public void Save(Stream stream)
         {
-            var bytes = ToBytes();
+            var bytes = _linearize ? Qpdf("--linearize", ToBytes()) : ToBytes();
             stream.Write(bytes, 0, bytes.Length);
         }
 
@@ -193,30 +191,55 @@ namespace Aspose.Pdf
         }
 
         /// <summary>
-        /// An encrypted file is opened with an owner password that this process encrypted with; it
-        /// is encrypted again on save (AES-256, empty user password), with the rights it had.
+        /// An encrypted file whose user password is empty opens without its owner password: it is
+        /// read as qpdf decrypts it, and encrypted again on save (AES-256, empty user password, a new
+        /// owner password) with the rights it had. A file that needs a password to open is refused.
         /// </summary>
         static PdfSharp.Pdf.PdfDocument OpenPdf(byte[] bytes)
         {
-            int tried = 0;
-            string password = null;
-            var pdf = PdfReader.Open(new MemoryStream(bytes), PdfDocumentOpenMode.Modify, args =>
-            {
-                lock (OwnerPasswords)
-                {
-                    if (tried < OwnerPasswords.Count)
-                        password = args.Password = OwnerPasswords[tried++];
-                    else
-                        args.Abort = true;
-                }
-            });
-            if (password != null)
-            {
-                var s = pdf.SecuritySettings;
-                SetEncryption(pdf, "", password, s.PermitAssembleDocument, s.PermitExtractContent, s.PermitPrint,
-                    s.PermitFullQualityPrint, s.PermitFormsFill, s.PermitAnnotations, s.PermitModifyDocument);
-            }
+            var pdf = PdfReader.Open(new MemoryStream(bytes), PdfDocumentOpenMode.Modify, args => args.Abort = true);
+            if (pdf != null)
+                return pdf;
+            var locked = PdfReader.Open(new MemoryStream(bytes), PdfDocumentOpenMode.Import, args => args.Abort = true);
+            if (locked == null)
+                throw new InvalidOperationException("The PDF is protected by a user password; it cannot be opened without it.");
+            pdf = PdfReader.Open(new MemoryStream(Qpdf("--decrypt", bytes)), PdfDocumentOpenMode.Modify);
+            var s = locked.SecuritySettings;
+            SetEncryption(pdf, "", Guid.NewGuid().ToString("N"), s.PermitAssembleDocument, s.PermitExtractContent, s.PermitPrint,
+                s.PermitFullQualityPrint, s.PermitFormsFill, s.PermitAnnotations, s.PermitModifyDocument);
             return pdf;
+        }
+
+        /// <summary>
+        /// Runs Debian's qpdf with the option on the bytes and gives the file it writes.
+        /// </summary>
+        static byte[] Qpdf(string option, byte[] bytes)
+        {
+            string source = Path.GetTempFileName(), target = source + ".pdf";
+            try
+            {
+                File.WriteAllBytes(source, bytes);
+                var info = new ProcessStartInfo("qpdf", option + " \"" + source + "\" \"" + target + "\"")
+                {
+                    UseShellExecute = false,
+                    RedirectStandardError = true,
+                    CreateNoWindow = true
+                };
+                using (var p = Process.Start(info))
+                {
+                    string err = p.StandardError.ReadToEnd();
+                    p.WaitForExit();
+                    // qpdf exits 3 when it succeeded with warnings.
+                    if (p.ExitCode != 0 && p.ExitCode != 3)
+                        throw new InvalidOperationException("qpdf failed: " + err);
+                }
+                return File.ReadAllBytes(target);
+            }
+            finally
+            {
+                File.Delete(source);
+                File.Delete(target);
+            }
         }
 
         static byte[] ReadAll(Stream stream)

@@ -259,7 +259,8 @@ namespace Aspose.Pdf
     }
 
     /// <summary>
-    /// The frames of an image file as PNG, with their size in points.
+    /// The frames of an image file as PNG, with their size in points; a resolution of 0 (Mono's
+    /// System.Drawing gives it for a BMP or a JPEG that stores none) counts as 96 dpi.
     /// </summary>
     internal class ImageFrames
     {
@@ -283,8 +284,8 @@ namespace Aspose.Pdf
                         frames.Add(new ImageFrames
                         {
                             Png = ms.ToArray(),
-                            Width = image.Width * 72.0 / image.HorizontalResolution,
-                            Height = image.Height * 72.0 / image.VerticalResolution
+                            Width = image.Width * 72.0 / (image.HorizontalResolution == 0 ? 96 : image.HorizontalResolution),
+                            Height = image.Height * 72.0 / (image.VerticalResolution == 0 ? 96 : image.VerticalResolution)
                         });
                     }
                 }

@@ -16,10 +16,11 @@ namespace Aspose.Words
 
 	public static class ConvertUtil
 	{
-		/// <summary>Pixels at the given resolution (dots per inch) in points (1/72 inch).</summary>
+		/// <summary>Pixels at the given resolution (dots per inch) in points (1/72 inch); a resolution of 0 (Mono's
+		/// System.Drawing gives it for a BMP or a JPEG that stores none) counts as 96.</summary>
 		public static double PixelToPoint(double pixels, double resolution)
 		{
-			return pixels * 72 / resolution;
+			return pixels * 72 / (resolution == 0 ? 96 : resolution);
 		}
 	}
 

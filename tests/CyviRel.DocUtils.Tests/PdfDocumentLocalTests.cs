@@ -1,4 +1,5 @@
 using System;
+using System.Diagnostics;
 using System.IO;
 using System.Linq;
 using System.Text;
@@ -46,6 +47,16 @@ namespace CyviRel.DocUtils.Tests
 		static string TextOf(PigDocument pdf, int page)
 		{
 			return pdf.GetPage(page).Text;
+		}
+
+		static string Qpdf(string arguments)
+		{
+			using (var qpdf = Process.Start(new ProcessStartInfo("qpdf", arguments) { UseShellExecute = false, RedirectStandardOutput = true }))
+			{
+				string output = qpdf.StandardOutput.ReadToEnd();
+				qpdf.WaitForExit();
+				return output;
+			}
 		}
 
 		[Fact]
@@ -96,8 +107,12 @@ namespace CyviRel.DocUtils.Tests
 		public void ImageStamps_TakeThePrintSize_OrThePixelSize()
 		{
 			var logo = Samples.Logo(_dir);
+			var bmp = Path.ChangeExtension(logo, "bmp");
+			using (var image = System.Drawing.Image.FromFile(logo))
+				image.Save(bmp, System.Drawing.Imaging.ImageFormat.Bmp);   // Mono writes no resolution: 96 dpi
 			_doc.AddImageStampWithAnchors(logo, "left", 10, "bottom", 10, 0, "1", false, 100, 72, 0);
 			_doc.AddImageStampEx(logo, 10, 10, 0, "2", false);
+			_doc.AddImageStampEx(bmp, 10, 10, 0, "3", false);
 
 			using (var pdf = Save())
 			{
@@ -109,7 +124,9 @@ namespace CyviRel.DocUtils.Tests
 				var pixels = pdf.GetPage(2).GetImages().Single().Bounds;
 				Assert.Equal(150, pixels.Width, 0);
 				Assert.Equal(75, pixels.Height, 0);
-				Assert.Empty(pdf.GetPage(3).GetImages());
+				var bitmap = pdf.GetPage(3).GetImages().Single().Bounds;
+				Assert.Equal(150, bitmap.Width, 0);
+				Assert.Equal(75, bitmap.Height, 0);
 			}
 		}
 
@@ -152,8 +169,31 @@ namespace CyviRel.DocUtils.Tests
 
 			_doc.Privilege = null;
 			_doc.FastWebView = true;
-			using (var pdf = Save())
+			var path = Path.Combine(_dir, "web.pdf");
+			Assert.True(_doc.SaveToFile(path), _doc.LastError);
+			Assert.Contains("no linearization errors", Qpdf($"--check-linearization \"{path}\""));
+			using (var pdf = PigDocument.Open(path))
 				Assert.False(pdf.IsEncrypted);
+		}
+
+		[Fact]
+		public void RestrictedPdf_OpensWithoutItsOwnerPassword_ButNotWithoutAUserPassword()
+		{
+			var letter = Path.Combine(_dir, "letter.pdf");
+			var restricted = Path.Combine(_dir, "restricted.pdf");
+			Qpdf($"--encrypt \"\" owner 256 --print=none -- \"{letter}\" \"{restricted}\"");
+			var doc = new PdfDocumentLocal(restricted);
+			Assert.True(doc.Open());
+			Assert.Equal(3, doc.PageCount);
+			doc.AddStampEx("RESTRICTED COPY", 10, 10, 0, "Helvetica", 10, "#000000", null, false);
+			var path = Path.Combine(_dir, "stamped.pdf");
+			Assert.True(doc.SaveToFile(path), doc.LastError);
+			using (var pdf = PigDocument.Open(path))
+				Assert.Contains("RESTRICTED COPY", TextOf(pdf, 3));
+
+			Qpdf($"--encrypt user owner 256 -- \"{letter}\" \"{restricted}\"");
+			var e = Assert.Throws<InvalidOperationException>(() => new PdfDocumentLocal(restricted).Open());
+			Assert.Contains("user password", e.Message);
 		}
 
 		[Fact]

@@ -67,6 +67,7 @@ namespace CyviRel.DocUtils.Tests
 			Assert.True(doc.Open());
 
 			string text = string.Join(" ", PageTexts(SaveStamped(doc)));
+			Assert.True(doc.Open(), doc.LastError);
 			Assert.Contains("alice@example.com", text);
 			Assert.Contains("bob@example.com", text);
 			Assert.Contains("Subject: Quarterly report", text);
@@ -97,19 +98,25 @@ namespace CyviRel.DocUtils.Tests
 			Assert.Contains("Not found", doc.LastError);
 		}
 
-		[Fact]
-		public void PngBecomesOnePageAtTheImagesSize()
+		/// <summary>
+		/// Mono writes no resolution into a JPEG or a BMP: such an image counts as 96 dpi.
+		/// </summary>
+		[Theory]
+		[InlineData("png")]
+		[InlineData("jpeg")]
+		[InlineData("bmp")]
+		public void ImageBecomesOnePageAtTheImagesSize(string ext)
 		{
-			byte[] png;
+			byte[] image;
 			using (var bitmap = new Bitmap(200, 100))
 			using (var stream = new MemoryStream())
 			{
 				bitmap.SetResolution(96, 96);
-				bitmap.Save(stream, System.Drawing.Imaging.ImageFormat.Png);
-				png = stream.ToArray();
+				bitmap.Save(stream, ext == "png" ? System.Drawing.Imaging.ImageFormat.Png : ext == "bmp" ? System.Drawing.Imaging.ImageFormat.Bmp : System.Drawing.Imaging.ImageFormat.Jpeg);
+				image = stream.ToArray();
 			}
-			var doc = new ImageDocument { Vault = _vault, File = Store("scan.png", png) };
-			Assert.True(doc.Open());
+			var doc = new ImageDocument { Vault = _vault, File = Store("scan." + ext, image) };
+			Assert.True(doc.Open(), doc.LastError);
 
 			using (var pdf = PdfDocument.Open(SaveStamped(doc)))
 			{
@@ -117,6 +124,7 @@ namespace CyviRel.DocUtils.Tests
 				Assert.Equal(150, pdf.GetPage(1).Width, 0);
 				Assert.Equal(75, pdf.GetPage(1).Height, 0);
 			}
+			Assert.True(doc.Open(), doc.LastError);
 		}
 
 		[Fact]

@@ -75,6 +75,13 @@ namespace Aspose.Pdf.Facades
                 {
                     width = _imageWidth;
                     height = _imageHeight;
+                    // A size that is not finite (worked out from a resolution read as 0): the picture's size at 96 dpi.
+                    if (double.IsNaN(width * height) || double.IsInfinity(width * height))
+                        using (var picture = System.Drawing.Image.FromFile(_imagePath))
+                        {
+                            width = picture.Width * 0.75;
+                            height = picture.Height * 0.75;
+                        }
                 }
 
                 var angle = Rotation * Math.PI / 180;
