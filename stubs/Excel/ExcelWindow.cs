@@ -11,6 +11,7 @@ namespace Excel
         private const int Rows = 100, Columns = 26;
         private readonly ExcelApplication app;
         private readonly DataGridView grid = new DataGridView();
+        private IXLWorksheet shownSheet;
 
         public ExcelWindow(ExcelApplication app)
         {
@@ -45,6 +46,10 @@ namespace Excel
 
         public void ShowSheet(IXLWorksheet sheet)
         {
+            // Another sheet is shown from A1, as a workbook just opened has A1 active.
+            if (sheet != shownSheet)
+                grid.CurrentCell = grid[0, 0];
+            shownSheet = sheet;
             for (int r = 0; r < Rows; r++)
                 for (int c = 0; c < Columns; c++)
                     grid[c, r].Value = sheet == null ? null : sheet.Cell(r + 1, c + 1).GetFormattedString();

@@ -1,8 +1,10 @@
-// Stand-in for Excel's workbook collection (1-based) and workbook: files are read and written through ClosedXML.
+// Stand-in for Excel's workbook collection (1-based) and workbook: OpenXML files are read and written through ClosedXML,
+// the 97-2003 binary ones through BinaryFile.
 using System;
 using System.Collections.Generic;
 using System.IO;
 using ClosedXML.Excel;
+using NPOI.POIFS.FileSystem;
 
 namespace Excel
 {
@@ -26,11 +28,15 @@ namespace Excel
             get { return books[index - 1]; }
         }
 
-        /// <summary>Opens an OpenXML workbook or template (the template itself, as Excel's Open does) and activates it.</summary>
+        /// <summary>Opens a workbook or template, OpenXML or 97-2003 binary (the template itself, as Excel's Open does) and
+        /// activates it.</summary>
         public Workbook Open(string Filename)
         {
             string path = Path.GetFullPath(Filename);
-            var book = new Workbook(app, path, new XLWorkbook(path));
+            bool binary;
+            using (FileStream stream = File.OpenRead(path))
+                binary = POIFSFileSystem.HasPOIFSHeader(stream);
+            var book = new Workbook(app, path, binary ? BinaryFile.Read(path) : new XLWorkbook(path), binary);
             books.Add(book);
             book.Activate();
             return book;
@@ -53,12 +59,16 @@ namespace Excel
     {
         // XlFileFormat codes of the OpenXML formats (workbook, macro workbook, macro template, template).
         private const int xlOpenXMLWorkbook = 51, xlOpenXMLWorkbookMacroEnabled = 52, xlOpenXMLTemplateMacroEnabled = 53, xlOpenXMLTemplate = 54;
+        // XlFileFormat codes of the 97-2003 binary template and workbook.
+        private const int xlTemplate = 17, xlExcel8 = 56;
 
         private readonly ExcelApplication app;
+        private bool binary;
 
-        internal Workbook(ExcelApplication app, string fullName, XLWorkbook book)
+        internal Workbook(ExcelApplication app, string fullName, XLWorkbook book, bool binary)
         {
             this.app = app;
+            this.binary = binary;
             FullName = fullName;
             Book = book;
             ReadOnly = (File.GetAttributes(fullName) & FileAttributes.ReadOnly) != 0;
@@ -87,16 +97,18 @@ namespace Excel
             app.Show(this);
         }
 
-        /// <summary>Writes the workbook under a new name in an OpenXML format. Passwords, backups and the read-only
-        /// recommendation are not written; the binary formats (such as 17, the 97-2003 template) cannot be.</summary>
+        /// <summary>Writes the workbook under a new name in an OpenXML or a 97-2003 binary format. Passwords, backups and
+        /// the read-only recommendation are not written.</summary>
         public void SaveAs(object Filename = null, object FileFormat = null, object Password = null, object WriteResPassword = null,
             object ReadOnlyRecommended = null, object CreateBackup = null)
         {
             int format = FileFormat == null ? xlOpenXMLWorkbook : Convert.ToInt32(FileFormat);
-            if (format != xlOpenXMLWorkbook && format != xlOpenXMLWorkbookMacroEnabled && format != xlOpenXMLTemplateMacroEnabled && format != xlOpenXMLTemplate)
-                throw new NotSupportedException("The Excel stand-in writes only the OpenXML formats (51-54), not format " + format + ".");
+            bool toBinary = format == xlTemplate || format == xlExcel8;
+            if (!toBinary && format != xlOpenXMLWorkbook && format != xlOpenXMLWorkbookMacroEnabled && format != xlOpenXMLTemplateMacroEnabled && format != xlOpenXMLTemplate)
+                throw new NotSupportedException("The Excel stand-in writes only the OpenXML formats (51-54) and the 97-2003 ones (17, 56), not format " + format + ".");
             string path = Path.GetFullPath(Filename == null ? FullName : Filename.ToString());
-            Book.SaveAs(path);
+            binary = toBinary;
+            Write(path);
             FullName = path;
             ReadOnly = false;
         }
@@ -105,9 +117,17 @@ namespace Excel
         public void Close(object SaveChanges = null)
         {
             if (SaveChanges != null && Convert.ToBoolean(SaveChanges))
-                Book.Save();
+                Write(FullName);
             app.Workbooks.Remove(this);
             Book.Dispose();
+        }
+
+        private void Write(string path)
+        {
+            if (binary)
+                BinaryFile.Write(Book, path);
+            else
+                Book.SaveAs(path);
         }
     }
 

@@ -1,5 +1,6 @@
 Imports System.Threading
 Imports ClosedXML.Excel
+Imports NPOI.HSSF.UserModel
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
@@ -152,7 +153,7 @@ Friend Class EditorRun
         Find(Of Button)(form, button).PerformClick()
     End Sub
 
-    ''' <summary>Writes a one-sheet OpenXML template whose A1 holds the text.</summary>
+    ''' <summary>Writes a one-sheet template whose A1 holds the text: 97-2003 binary for a .xlt, else OpenXML.</summary>
     Public Shared Function MakeTemplate(name As String, a1 As String) As String
         Dim folder = Path.Combine(Path.GetTempPath(), "DrariVia.Tests")
         Directory.CreateDirectory(folder)
@@ -160,6 +161,14 @@ Friend Class EditorRun
         If IO.File.Exists(file) Then
             IO.File.SetAttributes(file, FileAttributes.Normal)
             IO.File.Delete(file)
+        End If
+        If file.EndsWith(".xlt") Then
+            Dim binary As New HSSFWorkbook()
+            binary.CreateSheet("Sheet1").CreateRow(0).CreateCell(0).SetCellValue(a1)
+            Using stream = IO.File.Create(file)
+                binary.Write(stream)
+            End Using
+            Return file
         End If
         Using book As New XLWorkbook()
             book.AddWorksheet("Sheet1").Cell(1, 1).Value = a1
@@ -169,6 +178,11 @@ Friend Class EditorRun
     End Function
 
     Public Shared Function CellA1(file As String) As String
+        If file.EndsWith(".xlt") Then
+            Using stream = IO.File.OpenRead(file)
+                Return New HSSFWorkbook(stream).GetSheetAt(0).GetRow(0).GetCell(0).StringCellValue
+            End Using
+        End If
         Using book As New XLWorkbook(file)
             Return book.Worksheet(1).Cell(1, 1).GetString()
         End Using

@@ -129,6 +129,24 @@ Public Class EditorTests
     End Sub
 
     <Fact>
+    Public Sub Finished_NameWithoutExtension_SavesABinaryTemplate()
+        Dim template = Run.MakeTemplate("binary.xlt", "Title")
+        Dim saved = Path.Combine(Path.GetDirectoryName(template), "binarysaved")
+        File.Delete(saved & ".xlt")
+        Dim opened As Object = Nothing
+        Run.Play({"-template", template},
+            Run.OnEditor(Sub(f)
+                             opened = Run.ActiveCell().Value
+                             Run.Pick(f, "cbo_VariableTag", "Name")
+                             Run.Click(f, "cmd_Insert")
+                             Run.Click(f, "cmd_Finished")
+                         End Sub),
+            Run.PickFile(saved))
+        Assert.Equal("Title", opened)
+        Assert.Equal(Sheet & "DOCUMENT/DOCUMENT/Item[1]/@Name", Run.CellA1(saved & ".xlt"))
+    End Sub
+
+    <Fact>
     Public Sub Cancel_AsksFirst_YesQuitsExcel_NoKeepsTheForm()
         Dim template = Run.MakeTemplate("cancel.xltx", "")
         Dim keptAfterNo, keptAfterCancel As Boolean
