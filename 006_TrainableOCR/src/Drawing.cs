@@ -232,6 +232,7 @@ namespace TrainableOCR
                                 // that is still left, if any.
                                 mf.AddItemToSelectedAnnotationList(DrawingView.characteristics.Last().Annotation);
                                 mf.updateExtractionPanelControlValues(DrawingView.characteristics.Last());
+                                mf.setCharacteristicsLabelValue(DrawingView.characteristics.Count, DrawingView.characteristics.Count);
                             }
                             else
                             {
@@ -438,8 +439,9 @@ namespace TrainableOCR
 
                 using (System.Drawing.Bitmap full_image = (System.Drawing.Bitmap)System.Drawing.Image.FromFile(filename))
                 {
-                    float hres = full_image.HorizontalResolution;
-                    float vres = full_image.VerticalResolution;
+                    // Mono reports 0 dpi for an image that stores no resolution, where Windows reports 96.
+                    float hres = full_image.HorizontalResolution > 0 ? full_image.HorizontalResolution : 96;
+                    float vres = full_image.VerticalResolution > 0 ? full_image.VerticalResolution : 96;
                     // Each TIFF frame becomes one PDF page; single-frame images give one page.
                     int pageCount = full_image.GetFrameCount(System.Drawing.Imaging.FrameDimension.Page);
 

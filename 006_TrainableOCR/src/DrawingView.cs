@@ -532,13 +532,18 @@ namespace TrainableOCR
                     Page currentPageToWorkOn = null;
                     if (page == null)
                     {
-                        // The page field is zero-based, hence +1. If a page is given, every record
-                        // is drawn on that page regardless of the page field.
+                        // The page field is zero-based, hence +1. If a page is given, only the
+                        // records of that page are drawn.
                         currentPageToWorkOn = doc.GetPage(pagenumber + 1);
+                    }
+                    else if (pagenumber == page.GetIndex() - 1)
+                    {
+                        currentPageToWorkOn = page;
                     }
                     else
                     {
-                        currentPageToWorkOn = page;
+                        record_num++;
+                        continue;
                     }
                     Rect rctMediaBox = currentPageToWorkOn.GetMediaBox();
                     double docWidth = rctMediaBox.Width();
@@ -574,9 +579,9 @@ namespace TrainableOCR
                         {
                             aspectRatio = mainImage.Width / docHeight;
                             aspectRatio2 = mainImage.Height / docWidth;
-                            mLeftCoordinate = docHeight - (Convert.ToDouble(y2 / aspectRatio2));
+                            mLeftCoordinate = docWidth - (Convert.ToDouble(y2 / aspectRatio2));
                             mBottomCoordinate = (Convert.ToDouble(x1 / aspectRatio));
-                            mRightCoordinate = docHeight - (Convert.ToDouble(y1 / aspectRatio2));
+                            mRightCoordinate = docWidth - (Convert.ToDouble(y1 / aspectRatio2));
                             mTopCoordinate = (Convert.ToDouble(x2 / aspectRatio));
                         }
                         if (rotation == Page.Rotate.e_180)

@@ -754,6 +754,7 @@ namespace TrainableOCR
 			AddItemToSelectedAnnotationList(item.Annotation);
 			drawingView.SetCurrentPage(item.PageNumber);
 			multiDrawingView.ShowDrawingView(drawingView);
+			SetPageNavigationUI(item.PageNumber, item.DocumentObject.GetPageCount());
 			updateExtractionPanelControlValues(item);
 			drawingView.highlightSelectedAnnotation(item.PageNumber, item.Annotation);
 		}

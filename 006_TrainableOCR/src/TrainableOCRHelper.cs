@@ -81,6 +81,7 @@ namespace TrainableOCR
                 tif.SetField(TiffTag.BITSPERSAMPLE, 8);
                 tif.SetField(TiffTag.SAMPLESPERPIXEL, 3);
                 tif.SetField(TiffTag.PHOTOMETRIC, Photometric.RGB);
+                tif.SetField(TiffTag.PLANARCONFIG, PlanarConfig.CONTIG);
                 tif.SetField(TiffTag.COMPRESSION, Compression.LZW);
                 byte[] row = new byte[frame.Width * 3];
                 for (int y = 0; y < frame.Height; y++)

@@ -38,7 +38,7 @@ namespace DevExpress.XtraTab
             return page;
         }
 
-        public void RemoveAt(int index) { owner.BaseTabPages.RemoveAt(index); }
+        public void RemoveAt(int index) { owner.RemovePage(index); }
 
         public IEnumerator<XtraTabPage> GetEnumerator()
         {
@@ -66,6 +66,15 @@ namespace DevExpress.XtraTab
         }
 
         public int SelectedTabPageIndex => SelectedIndex;
+
+        /// <summary>Removes a page; the page left selected is shown and the change raised, as the suite's control
+        /// does (Mono's TabControl does neither).</summary>
+        internal void RemovePage(int index)
+        {
+            base.TabPages.RemoveAt(index);
+            if (SelectedTab != null) ((Control)SelectedTab).Visible = true;
+            OnSelectedIndexChanged(EventArgs.Empty);
+        }
 
         protected override void OnSelectedIndexChanged(EventArgs e)
         {

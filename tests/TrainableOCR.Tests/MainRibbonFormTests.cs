@@ -79,6 +79,23 @@ namespace TrainableOCR.Tests
         }
 
         [Fact]
+        public void AddDrawing_JpegWithoutResolution_BecomesAOnePagePdfAt96Dpi()
+        {
+            string jpg = Path.Combine(folder, "photo.jpg");
+            using (var bmp = new Bitmap(192, 96))
+                bmp.Save(jpg, System.Drawing.Imaging.ImageFormat.Jpeg);   // Mono's JPEG stores no resolution
+            Open(jpg);
+
+            using (var pdf = new PDFDoc(Path.Combine(folder, "photo.pdf")))
+            {
+                Assert.Equal(1, pdf.GetPageCount());
+                Rect box = pdf.GetPage(1).GetMediaBox();
+                Assert.Equal(new[] { 144.0, 72.0 }, new[] { box.Width(), box.Height() });
+            }
+            Assert.Equal("/1", Item<DevExpress.XtraBars.BarEditItem>("barEditNavSpecify").Caption);
+        }
+
+        [Fact]
         public void Extract_DragAddsASquareAndAQuestionMarkBoxWithItsPicture()
         {
             PDFDoc doc = Open(Ui.MakePdf(folder, "a.pdf", 1));
@@ -111,6 +128,38 @@ namespace TrainableOCR.Tests
             Assert.Empty(DrawingView.characteristics);
             Assert.Empty(Grid.GetSelectedRows());
             Assert.Equal(new[] { "b.pdf" }, views.GetAllOpenedDrawingTabNames());
+        }
+
+        [Fact]
+        public void RemoveDrawing_OfTheFirstTab_ShowsTheOtherDrawnWithItsStatus()
+        {
+            Open(Ui.MakePdf(folder, "a.pdf", 1));
+            Point a = Screen(100, 300), b = Screen(150, 350);
+            Extract(a.X, a.Y, b.X, b.Y);
+            Open(Ui.MakePdf(folder, "three.pdf", 3));
+            var tabs = (DevExpress.XtraTab.XtraTabControl)View.Parent.Parent;
+            tabs.SelectedTabPage = tabs.TabPages[1];
+            Ui.Pump();
+            Extract(a.X, a.Y, b.X, b.Y);
+            Ui.Click(form, "barBtnZoomIn");
+            DrawingView other = View;
+            tabs.SelectedTabPage = tabs.TabPages[0];
+            Ui.Pump();
+
+            Ui.Answer("Yes", () => Ui.Click(form, "barBtnRemoveDrawing"));
+            Ui.Pump();
+
+            Assert.Same(other, View);
+            Assert.True(View.Visible);
+            using (var shot = new Bitmap(View.Width, View.Height))
+            {
+                View.DrawToBitmap(shot, new Rectangle(0, 0, shot.Width, shot.Height));
+                Point g = Screen(200, 650);
+                Assert.Equal(Color.Gray.ToArgb(), shot.GetPixel(g.X, g.Y).ToArgb());
+            }
+            Assert.Equal("/3", Item<DevExpress.XtraBars.BarEditItem>("barEditNavSpecify").Caption);
+            Assert.Equal((View.GetZoom() / View.ActualSizeMultiplier).ToString("p1"), Item<DevExpress.XtraBars.BarItem>("statusBtnZoom").Caption);
+            Assert.Equal("1/1", Label);
         }
 
         [Fact]

@@ -36,7 +36,8 @@ namespace TrainableOCR.Tests
             return doc;
         }
 
-        /// <summary>A PDF of 300 x 160 point pages, each with two words in large letters at x 30 and 200, base line 100.</summary>
+        /// <summary>A PDF of 300 x 160 point pages, each with two words in large letters: on the first at x 30 and 200, base line 100;
+        /// on the later ones running upwards, so that turned clockwise they read at x 30 and 100, base line 60 from the top.</summary>
         private string TextPdf(string name, params string[] words)
         {
             if (GlobalFontSettings.FontResolver == null)
@@ -50,8 +51,13 @@ namespace TrainableOCR.Tests
                 using (XGraphics g = XGraphics.FromPdfPage(page))
                 {
                     var font = new XFont("DejaVu Sans", 28);
+                    if (i > 0)
+                    {
+                        g.TranslateTransform(0, 160);
+                        g.RotateTransform(-90);
+                    }
                     g.DrawString(words[i], font, XBrushes.Black, 30, 60);
-                    g.DrawString(words[i + 1], font, XBrushes.Black, 200, 60);
+                    g.DrawString(words[i + 1], font, XBrushes.Black, i > 0 ? 100 : 200, 60);
                 }
             }
             string path = Path.Combine(folder, name);
@@ -70,27 +76,24 @@ namespace TrainableOCR.Tests
             return DrawingView.characteristics.Skip(before).ToArray();
         }
 
-        /// <summary>Extracts a box over the page rectangle (points) and gives it the value.</summary>
-        private void Extract(string value, double x1, double y1, double x2, double y2)
-        {
-            Ui.Click(form, "barBtnExtract");
-            View.ConvPagePtToScreenPt(ref x1, ref y1, View.GetCurrentPage());
-            View.ConvPagePtToScreenPt(ref x2, ref y2, View.GetCurrentPage());
-            Ui.Drag(View, (int)x1, (int)y1, (int)x2, (int)y2);
-            Ui.Field<Control>(form, "textEditValue").Text = value;
-        }
-
         private static string Text(BoxCharacteristics[] boxes) => string.Concat(boxes.OrderBy(b => b.Left).Select(b => b.Value));
 
         [Fact]
         public void AutoExtract_BoxesTheRecognizedCharactersInsideTheDrag()
         {
-            Open(TextPdf("auto.pdf", "HELLO", "123"));
+            Open(TextPdf("auto.pdf", "HELLO", "123", "CD", "34"));
 
             BoxCharacteristics[] hello = AutoExtract(20, 80, 180, 140);
+            Ui.Click(form, "barBtnNavNext");
+            Ui.Click(form, "barBtnRotateClockwise");
+            BoxCharacteristics[] turned = AutoExtract(20, 10, 80, 150);
+            Ui.Click(form, "barBtnRotateCounterClockwise");
 
+            Assert.Empty(AutoExtract(180, 80, 290, 140));   // page 1's "123" stays on page 1
             Assert.Equal("HELLO", Text(hello));
             Assert.All(hello, b => Assert.True(b.Left >= 20 && b.Right <= 180 && b.Top >= 80 && b.Bottom <= 140 && b.PageNumber == 1));
+            Assert.Equal("CD34", string.Concat(turned.OrderBy(b => b.Top).Select(b => b.Value)));
+            Assert.All(turned, b => Assert.True(b.Left >= 36 && b.Right <= 64 && b.Top >= 27 && b.Bottom <= 140 && b.PageNumber == 2));
             Assert.False(form.IsAutoExtractEnable);
         }
 
@@ -99,23 +102,23 @@ namespace TrainableOCR.Tests
         {
             Assert.Empty(Dialogs(null, () => Ui.Click(form, "barBtnSave")));
 
-            string pdf = TextPdf("Training Doc.pdf", "HELLO", "123", "W", "4");
-            Open(pdf);
+            string pdf = TextPdf("Training Doc.pdf", "HELLO", "123", "CD", "34");
+            PDFDoc doc = Open(pdf);
             Assert.Equal(8, AutoExtract(20, 80, 290, 140).Length);
             Ui.Click(form, "barBtnNavNext");
             Ui.Click(form, "barBtnRotateClockwise");
-            Extract("W", 27, 96, 61, 124);
-            Extract("4", 197, 96, 220, 124);
+            Assert.Equal(4, AutoExtract(20, 10, 80, 150).Length);
 
             string trained = Path.Combine(folder, "shop.traineddata");
             Assert.Equal(new[] { "save", "Training finished." }, Dialogs(trained, () => Ui.Click(form, "barBtnSave")));
 
-            Assert.Equal("HELLO 123", Tesseract(pdf, "shop"));
+            Assert.Equal("HELLO 123", Tesseract(doc.GetPage(1), "shop"));
+            Assert.Equal("CD 34", Tesseract(doc.GetPage(2), "shop"));
             string[] upright = File.ReadAllLines(Path.Combine(work, "BoxFiles", "TrainingDoc.e_0.box"));
             string[] turned = File.ReadAllLines(Path.Combine(work, "BoxFiles", "TrainingDoc.e_90.box"));
             Assert.Equal(new[] { "H", "E", "L", "L", "O", "1", "2", "3", "?" }, upright.Select(l => l.Split(' ')[0]));
             Assert.Equal("? 0 0 0 0 1", upright.Last());
-            Assert.Equal(new[] { "W", "4", "?" }, turned.Select(l => l.Split(' ')[0]));
+            Assert.Equal(new[] { "C", "D", "3", "4", "?" }, turned.Select(l => l.Split(' ')[0]));
             Assert.Equal("? 0 0 0 0 0", turned.Last());
             Assert.Empty(Directory.GetFiles(work, "TrainingDoc*"));
         }
@@ -167,12 +170,16 @@ namespace TrainableOCR.Tests
         private static System.Collections.Generic.IEnumerable<Control> Controls(Control c) =>
             c.Controls.Cast<Control>().SelectMany(x => new[] { x }.Concat(Controls(x)));
 
-        /// <summary>What tesseract reads on the first page of the PDF with the trained data.</summary>
-        private string Tesseract(string pdf, string language)
+        /// <summary>What tesseract reads on the page, as the program shows it (turned or not, without its boxes), with the trained data.</summary>
+        private string Tesseract(Page page, string language)
         {
-            string png = Path.Combine(folder, "page");
-            Process.Start(new ProcessStartInfo("pdftoppm", $"-r 300 -png -singlefile -f 1 -l 1 \"{pdf}\" \"{png}\"") { UseShellExecute = false }).WaitForExit();
-            var run = new ProcessStartInfo("tesseract", $"\"{png}.png\" - --tessdata-dir \"{folder}\" -l {language} --oem 0 --psm 7")
+            string png = Path.Combine(folder, "page.png");
+            using (var draw = new PDFDraw(300))
+            {
+                draw.SetDrawAnnotations(false);
+                draw.Export(page, png, "PNG", null);
+            }
+            var run = new ProcessStartInfo("tesseract", $"\"{png}\" - --tessdata-dir \"{folder}\" -l {language} --oem 0 --psm 7")
             { UseShellExecute = false, RedirectStandardOutput = true, RedirectStandardError = true };
             using (Process p = Process.Start(run))
             {

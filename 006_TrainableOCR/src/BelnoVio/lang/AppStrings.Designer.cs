@@ -47,7 +47,7 @@ namespace BelnoVio.lang {
         }
         
         /// <summary>
-        ///   Looks up a localized string similar to Zoom Settings.
+        ///   Looks up a localized string similar to Zoom Out.
         /// </summary>
         internal static string txtZoomInOut {
             get {
