@@ -327,19 +327,22 @@ namespace CyviRel.DocUtils
         /// </summary>
         private void CalculateImagePrintSize(System.Drawing.Image image, out float width, out float height)
         {
+            // Mono reports 0 dpi for an image that stores no resolution, where Windows reports 96.
+            float hres = image.HorizontalResolution > 0 ? image.HorizontalResolution : 96;
+            float vres = image.VerticalResolution > 0 ? image.VerticalResolution : 96;
             if (this.PrintWidth > 0)
                 width = this.PrintWidth;
             else if (this.PrintHeight > 0)
                 width = (this.PrintHeight / image.Height) * image.Width;
             else
-                width = (image.Width * 72) / image.HorizontalResolution;
+                width = (image.Width * 72) / hres;
 
             if (this.PrintHeight > 0)
                 height = this.PrintHeight;
             else if (this.PrintWidth > 0)
                 height = (this.PrintWidth / image.Width) * image.Height;
             else
-                height = (image.Height * 72) / image.VerticalResolution;
+                height = (image.Height * 72) / vres;
         }
 
         private void ApplyOriginToStamp(MFStamps.PageRangeDimensions dimensions, StampSize stampSize, Stamp stamp)

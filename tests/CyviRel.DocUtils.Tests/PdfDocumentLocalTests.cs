@@ -112,7 +112,7 @@ namespace CyviRel.DocUtils.Tests
 				image.Save(bmp, System.Drawing.Imaging.ImageFormat.Bmp);   // Mono writes no resolution: 96 dpi
 			_doc.AddImageStampWithAnchors(logo, "left", 10, "bottom", 10, 0, "1", false, 100, 72, 0);
 			_doc.AddImageStampEx(logo, 10, 10, 0, "2", false);
-			_doc.AddImageStampEx(bmp, 10, 10, 0, "3", false);
+			_doc.AddImageStampWithAnchors(bmp, "right", 36, "top", 36, 0, "3", false, 0, 0, 0);
 
 			using (var pdf = Save())
 			{
@@ -124,9 +124,12 @@ namespace CyviRel.DocUtils.Tests
 				var pixels = pdf.GetPage(2).GetImages().Single().Bounds;
 				Assert.Equal(150, pixels.Width, 0);
 				Assert.Equal(75, pixels.Height, 0);
-				var bitmap = pdf.GetPage(3).GetImages().Single().Bounds;
+				var page = pdf.GetPage(3);
+				var bitmap = page.GetImages().Single().Bounds;
 				Assert.Equal(150, bitmap.Width, 0);
 				Assert.Equal(75, bitmap.Height, 0);
+				Assert.Equal(page.Width - 36, bitmap.Right, 0);
+				Assert.Equal(page.Height - 36, bitmap.Top, 0);
 			}
 		}
 

@@ -66,7 +66,6 @@ namespace Aspose.Pdf.Facades
             using (var gfx = XGraphics.FromPdfPage(page.PdfPage, options))
             {
                 double width, height;
-                ImageFrames picture = _text == null ? ImageFrames.Read(_imagePath)[0] : null;
                 if (_text != null)
                 {
                     width = _text.Lines.Max(line => gfx.MeasureString(line, _text.Font).Width);
@@ -76,12 +75,6 @@ namespace Aspose.Pdf.Facades
                 {
                     width = _imageWidth;
                     height = _imageHeight;
-                    // A size that is not finite (worked out from a resolution read as 0): the picture's size at 96 dpi.
-                    if (double.IsNaN(width * height) || double.IsInfinity(width * height))
-                    {
-                        width = picture.Width;
-                        height = picture.Height;
-                    }
                 }
 
                 var angle = Rotation * Math.PI / 180;
@@ -99,7 +92,7 @@ namespace Aspose.Pdf.Facades
                 }
                 else
                 {
-                    using (var image = XImage.FromStream(new MemoryStream(picture.Png)))
+                    using (var image = XImage.FromStream(new MemoryStream(ImageFrames.Read(_imagePath)[0].Png)))
                         gfx.DrawImage(image, -width / 2, -height / 2, width, height);
                 }
             }
