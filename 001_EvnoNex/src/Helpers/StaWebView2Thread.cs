@@ -24,6 +24,10 @@ namespace EvnoNex.Helpers
         /// waits for it instead of seeing a null environment.
         /// </summary>
         private static readonly TaskCompletionSource<bool> _readyTcs = new TaskCompletionSource<bool>();
+        /// <summary>
+        /// Context of the STA thread, used to wake its message loop when work is queued.
+        /// </summary>
+        private static volatile SynchronizationContext _staContext;
 
         static StaWebView2Thread()
         {
@@ -64,6 +68,7 @@ namespace EvnoNex.Helpers
                     tcs.TrySetException(ex);
                 }
             });
+            _staContext?.Post(_ => PumpQueue(), null);
             return tcs.Task;
         }
 
@@ -83,7 +88,7 @@ namespace EvnoNex.Helpers
         private static void PumpQueue()
         {
             // This drains everything queued so far and never blocks. An item added after draining
-            // waits for the next idle event.
+            // is picked up by the pump it posts or by the next idle event.
             while (_queue.TryTake(out Func<Task> workItem))
             {
                 // The returned task is not awaited, so an item that awaits lets the next item
@@ -97,12 +102,13 @@ namespace EvnoNex.Helpers
             CoInitializeEx(IntPtr.Zero, COINIT_APARTMENTTHREADED);
             // With this context in place, awaits started on this thread resume through the message
             // loop below.
-            SynchronizationContext.SetSynchronizationContext(new WindowsFormsSynchronizationContext());
+            _staContext = new WindowsFormsSynchronizationContext();
+            SynchronizationContext.SetSynchronizationContext(_staContext);
 
             _ = BootstrapAsync();
 
-            // Idle fires only while the loop is pumping messages. A queued item may wait until
-            // some message wakes the loop.
+            // Idle fires only while the loop is pumping messages. Each queued item also posts a
+            // pump message, so an idle loop wakes to run it.
             Application.Idle += (_, __) => PumpQueue();
             Application.Run();
         }
