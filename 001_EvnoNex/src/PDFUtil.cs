@@ -52,7 +52,8 @@ namespace EvnoNex
                     pdftron.SDF.ObjSet objSet = new pdftron.SDF.ObjSet();
                     // The pageNumber is not range-checked here. An out-of-range page makes the
                     // exception path return its message.
-                    pdftron.PDF.PDFDoc doc = new pdftron.PDF.PDFDoc(request.pdfFileName);
+                    using (pdftron.PDF.PDFDoc doc = new pdftron.PDF.PDFDoc(request.pdfFileName))
+                    {
                     doc.InitSecurityHandler();
                     draw.SetDPI(request.dpi);
                     pdftron.SDF.Obj encoderOptions = objSet.CreateDict();
@@ -66,6 +67,7 @@ namespace EvnoNex
                     if (pdfResponse.result == CCResult.Error)
                     {
                         pdfResponse.message = "Output file not created.";
+                    }
                     }
                 }
             }
