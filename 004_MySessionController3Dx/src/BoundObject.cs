@@ -326,8 +326,8 @@ namespace MySessionController3Dx
             }
             else if (cas != "")
             {
-                cookieCasTGC = new Cookie(CASTGCHeader, keyValCasTGC[1], parts[1], passportUrl3DX);
-                cookieCasTGCMultiTenant = new Cookie(multiTenantCasKey, tCasCookie[1], passportUrl3DX, passportUrl3DX);
+                cookieCasTGC = new Cookie(CASTGCHeader, keyValCasTGC[1], "/", domain);
+                cookieCasTGCMultiTenant = new Cookie(multiTenantCasKey, tCasCookie[1], "/", passportUrl3DX);
             }
 
             passportUrl += "/";

@@ -36,7 +36,7 @@ namespace MySessionController3Dx.Tests
 
             Assert.Equal(new[] { Login, Login, Host.Connect }, _host.Browser.Urls);
             Assert.Equal("TGC-42-abc", (string)Cookie("CASTGC")["value"]);
-            Assert.Equal("r1-eu1-iam.example.com", (string)Cookie("CASTGC")["domain"]);
+            Assert.Equal("example.com", (string)Cookie("CASTGC")["domain"]);
             Assert.Equal("TGC-42-abc", (string)Cookie("CASTGC_r1")["value"]);
         }
 
