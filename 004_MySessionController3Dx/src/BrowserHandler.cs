@@ -153,8 +153,8 @@ namespace MySessionController3Dx
 
                 WebServiceProxyHelper.s_HasProxy = true;
 
-                WebServiceProxyHelper.GetProxyUsername(_parent._spaceURL);
-                WebServiceProxyHelper.GetProxyPassword(_parent._spaceURL);
+                username = WebServiceProxyHelper.GetProxyUsername(_parent._spaceURL);
+                password = WebServiceProxyHelper.GetProxyPassword(_parent._spaceURL);
 
                 // prompt if either the username/password is empty
                 if (String.IsNullOrEmpty(username) || String.IsNullOrEmpty(password))
