@@ -453,7 +453,7 @@ namespace MySessionController3Dx
             if (isFile) return;
 
             PlatformFileInfo fileInfo = _iec.GetFileInfo(fileName, dir, true, false);
-            if (!string.IsNullOrEmpty(fileInfo.State) && IsMaturityStateWritable(fileInfo.State))
+            if (fileInfo == null || (!string.IsNullOrEmpty(fileInfo.State) && IsMaturityStateWritable(fileInfo.State)))
             {
                 return;
             }
@@ -521,7 +521,7 @@ namespace MySessionController3Dx
                 if (isFile) return;
 
                 PlatformFileInfo fileInfo = _iec.GetFileInfo(fileName, dir, true, false);
-                if (fileInfo.IsObsoleteFromServer)
+                if (fileInfo == null || fileInfo.IsObsoleteFromServer)
                 {
                     return;
                 }
@@ -705,6 +705,8 @@ namespace MySessionController3Dx
                             _swDependentFilesInfo.ToArray(),
                             _swExportedFilesInfo.ToArray(),
                             false, out bHasDependentFiles);
+                        if (DispatchScript != null)
+                            DispatchScript(this, new RelayedMessageEventArgs(ret));
                     }
                 }
                 else

@@ -61,6 +61,15 @@ namespace MySessionController3Dx.Tests
             Assert.Contains(_host.Connector.CookieVisitor.getAllCookies().Values, c => c.Name == "CASTGC_r1" && c.Value == "TGC-42-abc" && c.Domain == "r1-eu1-iam.example.com");
         }
 
+        [Fact]
+        public void PageReady_OfAProjectNotOnTheServer_SendsItsLocalContent()
+        {
+            OpenWithProject().Connector.Files[_project].ExistsOnServer = false;
+            _host.Page("pageReady");
+
+            Assert.Contains("dscef.receivedString({\"content\":\"part.ixprj\",\"lockedBy\":\"\"})", _host.Browser.Scripts);
+        }
+
         [Theory]
         [InlineData("save", "part.ixprj", "Save")]
         [InlineData("reload", "part.ixprj", "Reload")]
@@ -69,6 +78,8 @@ namespace MySessionController3Dx.Tests
         [InlineData("reserve", "report.pdf", "Reserve")]
         [InlineData("unreserve", "report.pdf", "UnReserve")]
         [InlineData("reserve", "part.sldprt", "")]
+        [InlineData("reserve", "other.ixprj", "")]
+        [InlineData("unreserve", "other.ixprj", "")]
         [InlineData("{\"operation\":\"connect\",\"operationVersion\":\"1.0\"}", "part.ixprj", "Connect")]
         public void PageMessage_SetsTheOperationModeTheHostPolls(string message, string selected, string mode)
         {
