@@ -567,6 +567,7 @@ namespace MySessionController3Dx
             {
                 errno = RevisionFormObj.selectedRevision;
             }
+            RevisionFormObj.Dispose();
             return errno;
         }
 

@@ -105,6 +105,10 @@ namespace MySessionController3Dx
 
         protected override void Dispose(bool disposing)
         {
+            if (disposing && cefHelper != null)
+            {
+                cefHelper.RelayMessage -= GetData;
+            }
             if (disposing && components != null)
             {
                 components.Dispose();
