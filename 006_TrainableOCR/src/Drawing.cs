@@ -179,7 +179,7 @@ namespace TrainableOCR
             }
             catch (Exception ee)
             {
-                
+                retDoc = null;
             }
 
             return retDoc;
@@ -511,7 +511,7 @@ namespace TrainableOCR
             }
             catch (Exception ee)
             {
-                
+                doc = null;
             }
 
             return doc;

@@ -76,6 +76,10 @@ namespace TrainableOCR.Tests
             using (Bitmap page = draw.GetBitmap(image.GetPage(1)))
                 Assert.Equal(120, page.GetPixel(page.Width / 2, page.Height / 2).R, 2.0);
             Assert.Equal(new[] { "two.pdf", "scan.pdf" }, views.GetAllOpenedDrawingTabNames());
+
+            string broken = Path.Combine(folder, "broken.png");
+            File.WriteAllText(broken, "not a picture");
+            Assert.Null(Drawing.LoadDrawingFromFile(ref broken));
         }
 
         [Fact]
