@@ -505,8 +505,9 @@ namespace TrainableOCR
 				}
 
 			}
-			catch (Exception)
+			catch (Exception ex)
 			{
+				MessageBox.Show(ex.Message, lang.AppStrings.ResourceManager.GetString("commandBarName"), MessageBoxButtons.OK, MessageBoxIcon.Error);
 			}
 			finally
 			{
@@ -607,7 +608,7 @@ namespace TrainableOCR
 
 			int index = this.getIndexOfSelectedAnnotationFromList();
 			// Stops at the first box.
-			if (index == 0) return;
+			if (index <= 0) return;
 
 			var item = DrawingView.characteristics[index - 1];
 
@@ -1138,7 +1139,7 @@ namespace TrainableOCR
 
 		/// <summary>
 		/// Does nothing during auto extract or for an invalid annotation. Otherwise the annotation
-		/// is removed, resized and pushed back on the active view's current page, and the image is
+		/// is removed, resized and pushed back on its own page, and the image is
 		/// captured again.
 		/// </summary>
 		private void updateAnnotation(BoxCharacteristics chr)
@@ -1146,12 +1147,12 @@ namespace TrainableOCR
 			if (chr.Annotation != null && chr.Annotation.IsValid() && !this.IsAutoExtractEnable)
 			{
 				Annot annot = chr.Annotation;
-				DrawingView pdfViewCtrl = this.multiDrawingView.ActiveDrawingView;
+				DrawingView pdfViewCtrl = this.multiDrawingView.GetDrawingView(chr.DocumentObject);
 
 				Rect annotRect = annot.GetRect();
 
-				PDFDoc doc = pdfViewCtrl.GetDoc();
-				Page page = doc.GetPage(pdfViewCtrl.GetCurrentPage());
+				PDFDoc doc = chr.DocumentObject;
+				Page page = doc.GetPage(chr.PageNumber);
 
 				annotRect.x1 = Convert.ToDouble(chr.Left);
 				annotRect.y1 = Convert.ToDouble(chr.Top);
@@ -1177,8 +1178,15 @@ namespace TrainableOCR
 
 				// The document is locked only around the capture.
 				doc.Lock();
-				Bitmap b = DrawingView.CaptureRegion(doc, page, annotRect.x1, annotRect.y1, annotRect.x2, annotRect.y2);
-				doc.Unlock();
+				Bitmap b;
+				try
+				{
+					b = DrawingView.CaptureRegion(doc, page, annotRect.x1, annotRect.y1, annotRect.x2, annotRect.y2);
+				}
+				finally
+				{
+					doc.Unlock();
+				}
 
 				this.pictCharView.DisplayFromBitmap(b);
 				chr.Img = b;

@@ -316,6 +316,20 @@ namespace TrainableOCR.Tests
         }
 
         [Fact]
+        public void Boxes_EditedWhileAnotherPageShows_StayOnTheirOwnPage()
+        {
+            PDFDoc doc = Open(Ui.MakePdf(folder, "two.pdf", 2));
+            Point a = Screen(100, 300), b = Screen(150, 350);
+            BoxCharacteristics box = Extract(a.X, a.Y, b.X, b.Y);
+            Ui.Click(form, "barBtnNavNext");
+            Assert.Equal(2, View.GetCurrentPage());
+
+            Item<Control>("textEditLeft").Text = "80";
+            Assert.Equal(80, box.Annotation.GetRect().x1);
+            Assert.Equal(new[] { 1, 0 }, new[] { doc.GetPage(1).GetNumAnnots(), doc.GetPage(2).GetNumAnnots() });
+        }
+
+        [Fact]
         public void Boxes_QuestionMarkCellsAreRed_InsertSymbolReplacesTheValue()
         {
             Open(Ui.MakePdf(folder, "a.pdf", 1));
