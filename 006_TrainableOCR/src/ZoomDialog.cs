@@ -17,7 +17,7 @@ namespace TrainableOCR
 		private double minVisualZoom = 0.01;
 		private double maxVisualZoom = 500;
 		/// <summary>
-		/// Stays 1 until a preset is checked or custom text passes validation.
+		/// Stays 1 until a preset is checked, a custom zoom is shown on load, or custom text passes validation.
 		/// </summary>
 		private double currZoom = 1;
 
@@ -88,6 +88,7 @@ namespace TrainableOCR
 				{
 					selOption = this.zOptCustom;
 					activeZoomCoeff = origDocZoom;
+					currZoom = origDocZoom;
 				}
 
 				// Checking a preset runs zOptPredefined_CheckedChanged, which sets currZoom from
