@@ -70,6 +70,8 @@ namespace pdftron.PDF.Details
         public void RemoveAnnotsFromTilingPage(UInt32 pageNum)
         {
             mAnnotTileSync.WaitOne();
+            try
+            {
             AnnotTile tile;
             // The page must exist, because only the matching tiles touch it; the tiles stay in the
             // list and are only taken off the page's annotation canvas.
@@ -86,7 +88,11 @@ namespace pdftron.PDF.Details
                         parentTilingPage.AnnotationHost.Children.Remove(tile.VisualElement);
                 }
             }                            
-            mAnnotTileSync.ReleaseMutex();
+            }
+            finally
+            {
+                mAnnotTileSync.ReleaseMutex();
+            }
         }
 
         // Event that's fired every time an operation arrives over the unmanaged/managed
@@ -153,6 +159,8 @@ namespace pdftron.PDF.Details
                 {    
                     mAnnotTileSync.WaitOne();
                     
+                    try
+                    {
                     AnnotTile tileInfo;
                     
                     TilingPage parentTilingPage = parent.GetTilingPage(pageNum);
@@ -165,7 +173,11 @@ namespace pdftron.PDF.Details
                             tileInfo.Attach(); 
                     }                    
 
-                    mAnnotTileSync.ReleaseMutex();
+                    }
+                    finally
+                    {
+                        mAnnotTileSync.ReleaseMutex();
+                    }
                 }
                 else
                 {
@@ -335,7 +347,11 @@ namespace pdftron.PDF.Details
                 // Removing always takes index 0, because each call shrinks the list; a foreach
                 // would fail once the list changes underneath it.
                 while (mAnnotTiles.Count > 0)
-                    RemoveAnnotTile(mAnnotTiles[0]);
+                {
+                    AnnotTile firstTile = mAnnotTiles[0];
+                    RemoveAnnotTile(firstTile);
+                    mAnnotTiles.Remove(firstTile);
+                }
                 this.mAnnotTileSync.ReleaseMutex();
             }
             catch (Exception e)
