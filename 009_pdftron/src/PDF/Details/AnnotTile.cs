@@ -274,7 +274,13 @@ namespace pdftron.PDF.Details
                             c.Children.Remove(mVisualElement);
                         }
                     } else {
-                        mVisualElement.Dispatcher.BeginInvoke(new VoidDelegate (Detach), DispatcherPriority.Normal, new object[] { });
+                        Viewbox element = mVisualElement;
+                        mVisualElement.Dispatcher.BeginInvoke(new VoidDelegate (() => {
+                            Canvas owner = element.Parent as Canvas;
+                            if (owner != null) {
+                                owner.Children.Remove(element);
+                            }
+                        }), DispatcherPriority.Normal, new object[] { });
                     }
                 }
             }
