@@ -65,10 +65,9 @@ namespace pdftron.PDF
 			[MarshalAs(UnmanagedType.U1)] bool demult, 
 			Matrix2D device_mtx)
 		{
-			// The buffer is sized width*height*num_comps and ignores stride, so stride must equal
-			// width*num_comps; for example 100x50 with 4 components gives 20000 bytes and a stride
-			// of 400.
-			Byte[] output = new Byte[width*height*num_comps];
+			// The buffer is sized from the larger of stride and width*num_comps, times height;
+			// for example 100x50 with 4 components and a stride of 400 gives 20000 bytes.
+			Byte[] output = new Byte[Math.Max(stride, width*num_comps)*height];
 			Rasterize(page, output, width, height, stride, num_comps, demult, device_mtx, null);
 			return output;
 		}
@@ -82,9 +81,9 @@ namespace pdftron.PDF
 			Matrix2D device_mtx,
 			Rect clip)
 		{
-			// Same sizing rule as the overload without a clip: the stride is not used to size the
-			// buffer, so a padded stride would need a larger caller-supplied buffer.
-			Byte[] output = new Byte[width*height*num_comps];
+			// Same sizing rule as the overload without a clip: a padded stride is accounted for
+			// when sizing the buffer.
+			Byte[] output = new Byte[Math.Max(stride, width*num_comps)*height];
 			Rasterize(page, output, width, height, stride, num_comps, demult, device_mtx, clip);
 			return output;
 		}
