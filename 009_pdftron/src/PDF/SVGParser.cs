@@ -16,6 +16,7 @@ namespace pdftron.PDF
         ValueType mFillColour;
         ValueType mStrokeColour;
         string mInput;
+        bool mDisposed;
         public SVGParser (string buf)
         {
             Init ();
@@ -50,8 +51,9 @@ namespace pdftron.PDF
 	    {
             // Native buffers are freed only on explicit Dispose; no finalizer path is shown that
             // releases them.
-            if (disposing) {
+            if (disposing && !mDisposed) {
                 FreeNativeBuffers ();
+                mDisposed = true;
             }
 	    }
 
