@@ -81,6 +81,7 @@ namespace DrariVia.Core.Tests
 
             Assert.Equal(new[] { "b" }, Utils.RetrieveCSVItems(2, "1:a,2:b"));
             Assert.Equal(new[] { "a", "b" }, Utils.RetrieveCSVItems(-1, "1:a,2:b"));
+            Assert.Equal(new[] { "a", "c" }, Utils.RetrieveCSVItems(-1, "1:a,c"));
             Assert.Equal("a", Utils.RetrieveFirstCSVItem("1:a,2:b"));
             Assert.True(Utils.IsNotFirstCSVItem("a,b", "b"));
             Assert.False(Utils.IsNotFirstCSVItem("b,b", "b"));

@@ -142,9 +142,9 @@ namespace DrariVia.LorroLio
                         {
                             var tempVal = cleanVal.Split(new string[] { ":" }, StringSplitOptions.RemoveEmptyEntries);
                             if (docID >= 0 && tempVal[0] == docID.ToString())
-                                sResult.Add(tempVal[1]);
+                                sResult.Add(tempVal.Length > 1 ? tempVal[1] : tempVal[0]);
                             else if (docID < 0)
-                                sResult.Add(tempVal[1]);
+                                sResult.Add(tempVal.Length > 1 ? tempVal[1] : tempVal[0]);
                         }
 
                     }
