@@ -252,7 +252,7 @@ namespace DrariVia.Math
             // TryParse comes first, so an empty string fails before result[0] could throw. A value
             // already starting with '+' or '-' is returned as is.
             if (TryParse(result, out test) && result[0] != '+' && result[0] != '-')
-                result = "+" + value;
+                result = "+" + result;
             return result;
         }
 
@@ -266,7 +266,7 @@ namespace DrariVia.Math
             string result = value.Trim();
             double test;
             if (TryParse(result, out test) && result[0] != '+' && result[0] != '-')
-                result = "-" + value;
+                result = "-" + result;
             return result;
         }
 
