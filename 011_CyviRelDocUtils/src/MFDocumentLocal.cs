@@ -199,7 +199,7 @@ namespace CyviRel.DocUtils
 		/// <returns></returns>
 		public virtual bool Save()
 		{
-			// save() does not check SaveToFile's result, so a failed save returns true when
+			// save() passes on SaveToFile's result, so a failed save returns false when
 			// exceptions are off.
 			try
 			{
@@ -279,8 +279,7 @@ namespace CyviRel.DocUtils
 		/// <returns></returns>
 		protected internal virtual bool save()
 		{
-			SaveToFile(this.LocalPath);
-			return true;
+			return SaveToFile(this.LocalPath);
 		}
 
 		#region PRIVATE METHODS

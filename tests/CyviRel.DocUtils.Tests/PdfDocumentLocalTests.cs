@@ -276,6 +276,9 @@ namespace CyviRel.DocUtils.Tests
 			Assert.StartsWith("The color definition 'red-ish' is not properly formatted.", _doc.LastError);
 			Assert.False(_doc.SaveToFile(Path.Combine(_dir, "no", "such", "dir.pdf")));
 			Assert.Contains("dir.pdf", _doc.LastError);
+			File.Delete(Path.Combine(_dir, "letter.pdf"));
+			Directory.CreateDirectory(Path.Combine(_dir, "letter.pdf"));
+			Assert.False(_doc.Save());
 		}
 
 		[Fact]
