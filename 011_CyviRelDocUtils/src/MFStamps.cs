@@ -91,11 +91,12 @@ namespace CyviRel.DocUtils
             // Page sizes are read before any stamp is built, because every placement depends on
             // the size of the page the stamp lands on.
             var dimensions = CollectPageRangeDimensions(pdfStream);
+            var output = new MemoryStream();
 
             using (var fileStamp = new PdfFileStamp())
             {
-                // The same stream is read here and overwritten by Save, so it must be both
-                // readable and writable.
+                // The same stream is read here and later overwritten with the result, so it must
+                // be both readable and writable.
                 fileStamp.BindPdf(pdfStream);
 
                 // One definition can produce several stamps: one per run of equal-sized pages, or
@@ -109,8 +110,14 @@ namespace CyviRel.DocUtils
                 fileStamp.KeepSecurity = true;
 
                 // save destination PDF file
-                fileStamp.Save(pdfStream);
+                fileStamp.Save(output);
             }
+
+            pdfStream.Position = 0;
+            pdfStream.SetLength(0);
+            output.Position = 0;
+            output.CopyTo(pdfStream);
+            output.Dispose();
         }
 
         /// <summary>
