@@ -52,14 +52,15 @@ namespace SWX3DDriveService
       private static extern void CoUninitialize();
 
       // Track intialization status
+      [ThreadStatic]
       private static bool _Inited = false;
 
       // Utility method to ensure OLE is initialized
       public static int DSCoInitialize()
       {
           int res = 0;
-          // The flag is static, so initialization is tracked per process, not per thread, although
-          // COM initialization is per thread.
+          // The flag is thread static, so initialization is tracked per thread, as COM
+          // initialization is per thread.
           if (!_Inited)     // Make sure we only initialize once to avoid overhead
           {
               res = CoInitialize(IntPtr.Zero);      // Initialize OLE
