@@ -95,16 +95,16 @@ namespace SWX3DDriveService
                 if (driveService != null)
                 {
                    // OpenSubKey returns null when the key is missing, and the GetValue calls below
-                   // would then throw.
+                   // are then skipped.
                    Microsoft.Win32.RegistryKey cilRegKey = Registry.CurrentUser.OpenSubKey(@"Software\Tellenix Systemes\SolidWorks Inspection PDM\Servers\3DEXPERIENCE");
                     string sRegUrl = "";
 
-                        object o = cilRegKey.GetValue("RegistryUrl");
+                        object o = cilRegKey != null ? cilRegKey.GetValue("RegistryUrl") : null;
                         if (o != null)
                             sRegUrl = o.ToString();
 
                         // Falls back to the second value name when the first is missing or empty.
-                        if (string.IsNullOrEmpty(sRegUrl))
+                        if (string.IsNullOrEmpty(sRegUrl) && cilRegKey != null)
                         {
                             o = cilRegKey.GetValue("3DRegistryURL");
                             if (o != null)
