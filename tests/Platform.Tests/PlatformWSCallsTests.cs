@@ -156,6 +156,8 @@ namespace Platform.Tests
             Assert.Matches("^[0-9A-F]{32}$", id);
             Assert.Equal("a,b\n1,2\n", Download(id));
             Assert.Equal(m_Platform.Work + "/" + id + "/report.csv", m_Calls.DownloadNonCadFilesFromPlatformAsync("x", id, m_Platform.Work + "/", m_Platform.SpaceUrl, m_Connector));
+            string named = Upload(Write("Prüfbericht.csv", "x"));
+            Assert.Equal(m_Platform.Work + "/" + named + "/Prüfbericht.csv", m_Calls.DownloadNonCadFilesFromPlatformAsync("x", named, m_Platform.Work + "/", m_Platform.SpaceUrl, m_Connector));
         }
 
         [Fact]
@@ -177,6 +179,15 @@ namespace Platform.Tests
             Assert.Equal("v1", Download(first));
             Assert.Equal("v3", Download(revised));
             Assert.Equal("", Upload(Path.Combine(m_Platform.Work, "gone.txt"), revised));
+        }
+
+        [Fact]
+        public void UploadOutputFiles_without_a_checkin_ticket_gives_an_empty_id()
+        {
+            string path = Write("late.txt", "v1"), retired = m_Platform.SpaceUrl + "/retired";
+
+            Assert.Equal("", m_Calls.UploadOutputFilesToPlatformAsync("", path, "", false, "", "", retired, CollabSpace, Tenant, false));
+            Assert.Equal("", m_Calls.UploadOutputFilesToPlatformAsync("", path, Upload(path), false, "", "", retired, CollabSpace, Tenant, false));
         }
 
         [Fact]
@@ -235,6 +246,8 @@ namespace Platform.Tests
             Assert.Equal(cache + "0000/missing.pdf", path);
             Assert.False(File.Exists(path));
             Assert.Equal("", m_Calls.GetParentPhysicalId("unknown.ixprj", m_Platform.Work, m_Connector));
+            m_Connector.Files[Path.Combine(m_Platform.Work, "lost.ixprj")] = null;
+            Assert.Equal("", m_Calls.GetParentPhysicalId("lost.ixprj", m_Platform.Work, m_Connector));
         }
 
         [Fact]

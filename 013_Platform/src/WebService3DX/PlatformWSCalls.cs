@@ -249,8 +249,8 @@ namespace WebService3DX
 			string name = Path.GetFileName(fileName);
 			string filePath = FilePath;
 			_3DExperience.PlatformFileInfo platformfileinfo = _iec.GetFileInfo(name, filePath, true, true);
-			// A file known to the connector but not on the server yields an empty id.
-			if(platformfileinfo != null && platformfileinfo.ExistsOnServer == false)
+			// A file unknown to the connector, or known but not on the server, yields an empty id.
+			if(platformfileinfo == null || platformfileinfo.ExistsOnServer == false)
 			{
 				Monitor.Exit(_lockObject);
 				return rtnPhysicalId;
@@ -466,6 +466,11 @@ namespace WebService3DX
 				string response = task.Result;
 				var checkinTicketBody =
 						JsonConvert.DeserializeObject<Platform.CheckinTicketJSONData.Rootobject>(response);
+				if (checkinTicketBody == null || !checkinTicketBody.success)
+				{
+					Trace.WriteLine("WS call error - problem with PUT call");
+					return;
+				}
 				
 				var checkinTicketdataElement = checkinTicketBody.data[0].dataelements;
 
@@ -559,6 +564,11 @@ namespace WebService3DX
 			string response1 = task.Result;
 			var checkinTicketBody =
 					JsonConvert.DeserializeObject<Platform.CheckinTicketJSONData.Rootobject>(response1);
+			if (checkinTicketBody == null || !checkinTicketBody.success)
+			{
+				Trace.WriteLine("WS call error - problem with PUT call");
+				return newOid;
+			}
 			
 			var checkinTicketdataElement = checkinTicketBody.data[0].dataelements;
 			
@@ -695,7 +705,7 @@ namespace WebService3DX
 					string jsonString = JsonConvert.SerializeObject(JsonBody);
 					wsurl = spaceURL + ("/resources/v1/modeler/documents/?$include=versions&" + tenantQuery);
 					wsurl += "&SecurityContext=" + securityContext;
-					byte[] data = Encoding.ASCII.GetBytes(jsonString);
+					byte[] data = Encoding.UTF8.GetBytes(jsonString);
 					Task<string>  task2 = Task.Run( async () => await SendRequest(wsurl, HttpMethod.Put, "application/json", data));
 					task2.Wait();
 					string response2 = task2.Result;
@@ -724,11 +734,11 @@ namespace WebService3DX
 			task.Wait();
 			string response1 = task.Result;
 			var checkinTicketBody = JsonConvert.DeserializeObject<global::Platform.CheckinTicketJSONData.Rootobject>(response1);
-			// A failed ticket call is only logged. Execution continues and fails at the data
-			// access below if there is no data.
+			// A failed ticket call is logged and an empty id is returned.
 			if (checkinTicketBody == null || !checkinTicketBody.success)
 			{
 				Trace.WriteLine("WS call error - problem with PUT call");	
+				return newOid;
 			}
 
 			var checkinTicketdataElement = checkinTicketBody.data[0].dataelements;
@@ -850,7 +860,7 @@ namespace WebService3DX
 
 				string securityContext = currSelectedCollabSpace.StartsWith("ctx::") ? currSelectedCollabSpace : ("ctx::" + currSelectedCollabSpace);
 				url = url + ("&SecurityContext=" + securityContext);
-				byte[] data = Encoding.ASCII.GetBytes(jsonString);
+				byte[] data = Encoding.UTF8.GetBytes(jsonString);
 				Task<string>  task2 = Task.Run( async () => await SendRequest(url, HttpMethod.Post, "application/json", data));
 				task2.Wait();
 				string response2 = task2.Result;
