@@ -714,7 +714,7 @@ namespace WebService3DX
 			return filePhysID;
         }
 
-		//QUEST 1237- Export Support: Upload output file as separate connected file objects
+		//Export Support: Upload output file as separate connected file objects
 		 public string UploadOutputFilesToPlatformAsync(string sourceFilePhID, string filePathToUpload, string filePhysID, bool isNewRevision, 
 										string revision, string revisionComment, string spaceURL, string currSelectedCollabSpace, string tenant, bool blExport)
 		{
