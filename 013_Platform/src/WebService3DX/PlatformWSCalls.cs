@@ -240,7 +240,7 @@ namespace WebService3DX
 		{
 			if (iEConnector is _3DExperience.IInspectionPowerByConnector)
 			{
-				_iec = (_3DExperience.IInspectionPowerByConnector)(iEConnector as _3DExperience.IInspectionPowerByConnector);
+				_iec = (_3DExperience.IInspectionPowerByConnector)iEConnector;
 			}
 			string rtnPhysicalId = "";
 			// The lock is held across the connector's GetFileInfo call, so concurrent callers run
@@ -376,7 +376,7 @@ namespace WebService3DX
 		{
 			if (iEConnector is _3DExperience.IInspectionPowerByConnector)
 			{
-				_iec = (_3DExperience.IInspectionPowerByConnector)(iEConnector as _3DExperience.IInspectionPowerByConnector);
+				_iec = (_3DExperience.IInspectionPowerByConnector)iEConnector;
 			}
 			string webResponse = "";
 			string ENO_CSRF_TOKEN = "";
@@ -1005,7 +1005,7 @@ namespace WebService3DX
         {
 			if (iEConnector is _3DExperience.IInspectionPowerByConnector)
 			{
-				_iec = (_3DExperience.IInspectionPowerByConnector)(iEConnector as _3DExperience.IInspectionPowerByConnector);
+				_iec = (_3DExperience.IInspectionPowerByConnector)iEConnector;
 			}
 			string actualCache = "";
 			// For a MyInspectionWork cache, only the segment after the last '/' is kept under the
