@@ -615,14 +615,14 @@ namespace EvnoNex
         /// </summary>
         static (int widthPx, int heightPx) CropPixelsAtDpi(pdftron.PDF.Page page, double dpi)
         {
-            // Despite its name, crop holds the MediaBox. That keeps the raster size consistent
-            // with the MediaBox normalization used for link rects. Example: 612 x 792 pt at 150
-            // dpi gives 1275 x 1650 px, swapped to 1650 x 1275 at 90° or 270°.
-            pdftron.PDF.Rect crop = page.GetMediaBox();           // points (72 per inch), drawing uses the media box
+            // The MediaBox keeps the raster size consistent with the MediaBox normalization used
+            // for link rects. Example: 612 x 792 pt at 150 dpi gives 1275 x 1650 px, swapped to
+            // 1650 x 1275 at 90° or 270°.
+            pdftron.PDF.Rect mediaBox = page.GetMediaBox();       // points (72 per inch), drawing uses the media box
 
             double userUnit = page.GetUserUnitSize();           // typically 1.0 unless custom UserUnit
-            double wIn = crop.Width() * userUnit / 72.0;
-            double hIn = crop.Height() * userUnit / 72.0;
+            double wIn = mediaBox.Width() * userUnit / 72.0;
+            double hIn = mediaBox.Height() * userUnit / 72.0;
             int widthPx = (int)Math.Round(wIn * dpi);
             int heightPx = (int)Math.Round(hIn * dpi);
 
