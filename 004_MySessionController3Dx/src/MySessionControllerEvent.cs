@@ -426,10 +426,9 @@ namespace MySessionController3Dx
 
             return false;
         }
-        private bool IsMaturityStateWritable(string state)
+        private bool IsMaturityStateReadOnly(string state)
         {
-            // Despite its name, this returns true for obsolete and released states, and
-            // reservation is refused for those states.
+            // True for obsolete and released states, for which reservation is refused.
             return (state.ToLower().Equals("obsolete") || state.ToLower().Equals("released"));
         }
         public void ProcessReserve(string path)
@@ -453,7 +452,7 @@ namespace MySessionController3Dx
             if (isFile) return;
 
             PlatformFileInfo fileInfo = _iec.GetFileInfo(fileName, dir, true, false);
-            if (fileInfo == null || (!string.IsNullOrEmpty(fileInfo.State) && IsMaturityStateWritable(fileInfo.State)))
+            if (fileInfo == null || (!string.IsNullOrEmpty(fileInfo.State) && IsMaturityStateReadOnly(fileInfo.State)))
             {
                 return;
             }
