@@ -1,5 +1,6 @@
 using System;
 using System.Security;
+using System.Drawing.Imaging;
 using System.Runtime.InteropServices;
 using pdftron.Common;
 using pdftron.SDF;

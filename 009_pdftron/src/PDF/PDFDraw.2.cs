@@ -1,7 +1,0 @@
-using System.Drawing.Imaging;
-using pdftron.Common;
-using pdftron.SDF;
-
-namespace pdftron.PDF
-{
-}
