@@ -97,11 +97,11 @@ Public Class frm_xPathEditor
         projectPropertyTag(arrayCount, 0) = "iex:DRARIVIA/@PartNumberDashRev"
         projectPropertyTag(arrayCount, 1) = Localization.AppStrings.txtPartNumberDashRev
 
-        ReDim bomTag(4, 1)
-        ReDim specTag(6, 1)
-        ReDim attributeTag(37, 1)
-        ReDim documentVariable(5, 1)
-        ReDim measurementVariable(2, 1)
+        ReDim bomTag(BOM_TAG_COUNT, 1)
+        ReDim specTag(SPEC_TAG_COUNT, 1)
+        ReDim attributeTag(ATTRIBUTE_TAG_COUNT, 1)
+        ReDim documentVariable(DOCUMENT_TAG_COUNT, 1)
+        ReDim measurementVariable(MEASUREMENT_TAG_COUNT, 1)
 
     End Sub
 
@@ -412,8 +412,8 @@ Public Class frm_xPathEditor
         Me.sortTags(customPropertyNames, customPropertyValues, Me.attributeTag)
 
         ' Get the Part Number tag names
-        Dim bomTagNames(4) As String
-        Dim bomTagValues(4) As String
+        Dim bomTagNames(BOM_TAG_COUNT) As String
+        Dim bomTagValues(BOM_TAG_COUNT) As String
         bomTagNames(0) = "iex:DRARIVIA/INSPECTION_SHEET/BILLOFMATERIAL/BOMITEM/@PartNumber"               ' Part Number
         bomTagValues(0) = Localization.AppStrings.txtPartNumber
         bomTagNames(1) = "iex:DRARIVIA/INSPECTION_SHEET/BILLOFMATERIAL/BOMITEM/@PartName"                 ' Part Name
@@ -427,8 +427,8 @@ Public Class frm_xPathEditor
         Me.sortTags(bomTagNames, bomTagValues, Me.bomTag)
 
         ' Get the Specification tag names
-        Dim specificationNames(6) As String
-        Dim specificationValues(6) As String
+        Dim specificationNames(SPEC_TAG_COUNT) As String
+        Dim specificationValues(SPEC_TAG_COUNT) As String
         specificationNames(0) = "iex:DRARIVIA/INSPECTION_SHEET/SPECIFICATIONS/SPECIFICATION/@Type"             ' Type
         specificationValues(0) = Localization.AppStrings.txtType
         specificationNames(1) = "iex:DRARIVIA/INSPECTION_SHEET/SPECIFICATIONS/SPECIFICATION/@Name"            ' Name
