@@ -120,7 +120,7 @@ namespace Aspose.Pdf.Facades
         }
 
         /// <summary>
-        /// Draws the stamps onto the bound PDF and writes the result to the stream from its start.
+        /// Draws the stamps onto the bound PDF and writes the result to the stream.
         /// </summary>
         public void Save(Stream output)
         {
@@ -133,8 +133,6 @@ namespace Aspose.Pdf.Facades
                     doc.Decrypt();
 
                 var bytes = doc.ToBytes();
-                output.Seek(0, SeekOrigin.Begin);
-                output.SetLength(0);
                 output.Write(bytes, 0, bytes.Length);
             }
         }
