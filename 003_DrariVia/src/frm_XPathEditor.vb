@@ -244,7 +244,7 @@ Public Class frm_xPathEditor
     End Sub
     Private Sub setMeasurementsComboBox()
 
-        Dim upperBound As Integer = UBound(Me.measurementVariable) - 1
+        Dim upperBound As Integer = UBound(Me.measurementVariable)
 
         Me.cbo_Measurements.Items.Clear()
         For i As Integer = 0 To upperBound
@@ -616,7 +616,7 @@ Public Class frm_xPathEditor
                     Finally
                         ' Runs even when Open fails. The user's alert setting is stored so that
                         ' FormClosing can restore it when Excel stays open.
-                        bDisplayAlerts = XL.displayalerts
+                        If XL.displayalerts Then bDisplayAlerts = True
                         XL.displayalerts = False
                     End Try
                 End If
@@ -702,9 +702,11 @@ Public Class frm_xPathEditor
             End If
             If Not appRegKey Is Nothing Then
                 Dim CurverKey As RegistryKey = appRegKey.OpenSubKey("CurVer")
+                appRegKey.Close()
 
                 Dim version As Object = CurverKey.GetValue("")
                 If Not CurverKey Is Nothing Then
+                    CurverKey.Close()
                     ' CurVer holds a ProgID such as "Excel.Application.16"; removing the 18
                     ' characters of "Excel.Application." leaves "16". The result stays -1 when no
                     ' key is found or parsing fails, and the dialogs then offer only the older

@@ -26,7 +26,7 @@ Public Class EditorTests
         Assert.Equal({"Heat Lot", "Batch", "Part Number-Revision"}, props)
         Assert.Equal(39, chars.Length)
         Assert.Contains("Coating", chars)
-        Assert.Equal({6, 5, 7, 2}, counts)
+        Assert.Equal({6, 5, 7, 3}, counts)
         Assert.Empty(r.Messages.Skip(1))
     End Sub
 
@@ -101,6 +101,26 @@ Public Class EditorTests
         Assert.Equal(second, shown)
         Assert.Equal("Second", cell)
         Assert.Equal("First", Run.CellA1(first))
+    End Sub
+
+    <Fact>
+    Public Sub Change_ThenFinishedKeepingExcelOpen_GivesBackTheUserAlertSetting()
+        Dim first = Run.MakeTemplate("alerts1.xltx", "First")
+        Dim second = Run.MakeTemplate("alerts2.xltx", "Second")
+        Dim saved = Path.Combine(Path.GetDirectoryName(first), "alertssaved.xltx")
+        File.Delete(saved)
+        Dim excel As Object = Nothing
+        Dim r = Run.Play({"-template", first},
+            Run.OnEditor(Sub(f) Run.Click(f, "btnChange")),
+            Run.PickFile(second),
+            Run.OnEditor(Sub(f)
+                             excel = f.GetType().GetField("XL", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(f)
+                             Run.Find(Of CheckBox)(f, "ckCloseTemplate").Checked = False
+                             Run.Click(f, "cmd_Finished")
+                         End Sub),
+            Run.PickFile(saved))
+        Assert.True(r.ExcelLeftOpen)
+        Assert.True(CBool(excel.DisplayAlerts))
     End Sub
 
     <Fact>
