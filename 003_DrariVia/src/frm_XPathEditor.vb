@@ -256,15 +256,15 @@ Public Class frm_xPathEditor
 
         ' On error the message is shown, and combos filled before the failure keep their items.
         Try
-            Dim upperBoundandom As Integer = UBound(Me.bomTag)
+            Dim upperBoundBom As Integer = UBound(Me.bomTag)
             Me.cbo_BillOfMaterial.Items.Clear()
-            For i As Integer = 0 To upperBoundandom
+            For i As Integer = 0 To upperBoundBom
                 Me.cbo_BillOfMaterial.Items.Add(Me.bomTag(i, 1))
             Next
 
-            Dim upperBoundSpecx As Integer = UBound(Me.specTag)
+            Dim upperBoundSpecs As Integer = UBound(Me.specTag)
             Me.cbo_Specifications.Items.Clear()
-            For i As Integer = 0 To upperBoundSpecx
+            For i As Integer = 0 To upperBoundSpecs
                 Me.cbo_Specifications.Items.Add(Me.specTag(i, 1))
             Next
 
