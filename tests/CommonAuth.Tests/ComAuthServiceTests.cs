@@ -1,6 +1,7 @@
 using CommonAuth.ZENVAVIK;
 using EvnoNex.CommonAuth;
 using System;
+using System.Reflection;
 using System.Security.Authentication;
 using System.Threading.Tasks;
 using Xunit;
@@ -52,10 +53,11 @@ namespace CommonAuth.Tests
         [Fact]
         public void LoginStaticAndLogoutStaticDoNotHang()
         {
-            IComAuthSettings settings = ComAuthFactory.CreateAuthSettings();
-            ComAuthFactory.CreateAuthServiceWithSettings(settings);
+            var factory = new ComAuthFactory();
+            IComAuthSettings settings = factory.CreateAuthSettings();
+            factory.CreateAuthServiceWithSettings(settings);
 
-            Task<bool[]> run = Task.Run(() => new[] { ComAuthFactory.LoginStatic(settings).IsLoggedIn, ComAuthFactory.LogoutStatic(settings) });
+            Task<bool[]> run = Task.Run(() => new[] { factory.LoginStatic(settings).IsLoggedIn, factory.LogoutStatic(settings) });
             Assert.True(run.Wait(TimeSpan.FromSeconds(30)));
             Assert.Equal(new[] { true, true }, run.Result);
         }
@@ -63,8 +65,10 @@ namespace CommonAuth.Tests
         [Fact]
         public void FactoryCreatesAndConfiguresServices()
         {
-            IComAuthSettings settings = ComAuthFactory.CreateAuthSettings();
-            IComAuthService auth = ComAuthFactory.CreateAuthServiceWithSettings(settings);
+            // As a COM client does: it creates the factory by its class and calls it late-bound.
+            object factory = Activator.CreateInstance(typeof(ComAuthFactory));
+            var settings = (IComAuthSettings)typeof(ComAuthFactory).InvokeMember("CreateAuthSettings", BindingFlags.InvokeMethod, null, factory, null);
+            var auth = (IComAuthService)typeof(ComAuthFactory).InvokeMember("CreateAuthServiceWithSettings", BindingFlags.InvokeMethod, null, factory, new object[] { settings });
 
             // The service fills the caller's settings from the app settings.
             Assert.Equal("evnonex-desktop-dev", settings.ClientId);
@@ -72,7 +76,7 @@ namespace CommonAuth.Tests
             Assert.Equal("evnonex-local", settings.GcipProjectId);
 
             auth.SetSettings(settings);
-            Assert.Throws<ArgumentException>(() => ComAuthFactory.LoginStatic(null));
+            Assert.Throws<ArgumentException>(() => ((ComAuthFactory)factory).LoginStatic(null));
             auth.Dispose();
             Assert.Throws<ObjectDisposedException>(() => auth.LoginAsync());
         }

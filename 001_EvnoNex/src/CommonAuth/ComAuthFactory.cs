@@ -9,28 +9,28 @@ namespace EvnoNex.CommonAuth
     [ClassInterface(ClassInterfaceType.None)]
     [ProgId("EvnoNex.ComAuthFactory")]
     [ComVisible(true)]
-    public static class ComAuthFactory
+    public class ComAuthFactory
     {
         [ComVisible(true)]
-        public static IComAuthService CreateAuthService()
+        public IComAuthService CreateAuthService()
         {
             return new ComAuthService();
         }
 
         [ComVisible(true)]
-        public static IComAuthService CreateAuthServiceWithSettings(IComAuthSettings settings)
+        public IComAuthService CreateAuthServiceWithSettings(IComAuthSettings settings)
         {
             return new ComAuthService(settings);
         }
 
         [ComVisible(true)]
-        public static IComAuthSettings CreateAuthSettings()
+        public IComAuthSettings CreateAuthSettings()
         {
             return new ComAuthSettings();
         }
 
         [ComVisible(true)]
-        public static IComAuthCredentials LoginStatic(IComAuthSettings settings)
+        public IComAuthCredentials LoginStatic(IComAuthSettings settings)
         {
             // Only this concrete class exposes the internal settings, so another implementation of
             // the interface is rejected.
@@ -49,7 +49,7 @@ namespace EvnoNex.CommonAuth
         }
 
         [ComVisible(true)]
-        public static bool LogoutStatic(IComAuthSettings settings)
+        public bool LogoutStatic(IComAuthSettings settings)
         {
             if (!(settings is ComAuthSettings comSettings))
             {
