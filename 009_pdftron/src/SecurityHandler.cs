@@ -335,9 +335,8 @@ public partial class StdSecurityHandler : SecurityHandler
 	/// <returns>cloned security handler</returns>
 	public override SDF.SecurityHandler Clone()
 	{
-		// Returns the same instance rather than a copy, so changes made through the "clone" also
-		// affect the original.
-		return this;
+		// A separate copy: changes made through the clone leave the original as it is.
+		return (SDF.SecurityHandler)MemberwiseClone();
 	}
 
 }
