@@ -176,8 +176,8 @@ namespace TrainableOCR
                     // The same index is removed twice because removing the first shifts the next
                     // annotation down into that slot, so together these drop the last two
                     // annotations that marked the dragged area. If the page holds fewer than two
-                    // annotations, the index is out of range and the outer catch silently ends the
-                    // whole mouse-up.
+                    // annotations, the index is out of range and the outer catch reports it and ends
+                    // the whole mouse-up.
                     pg.AnnotRemove(totalAnnotsOnPage - 2);
 
                     // The coordinates are put in left-right and top-bottom order before they are
@@ -289,8 +289,20 @@ namespace TrainableOCR
                 }
                 #endregion
             }
-            catch (Exception)
+            catch (Exception ex)
             {
+                System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default;
+                if (GetMainFormObject().IsAutoExtractEnable)
+                {
+                    // A failed auto-extract removes its page image and box file and ends the mode, as a
+                    // finished one does.
+                    string tempFiles = Path.Combine(IXControls.IXPaths.GetApplicationDataFolder(), "TrainableOCR", Path.GetFileNameWithoutExtension(doc.GetFileName()));
+                    File.Delete(tempFiles + ".tif");
+                    File.Delete(tempFiles + ".box");
+                    GetMainFormObject().IsAutoExtractEnable = false;
+                    this.SetToolMode(PDFViewCtrl.ToolMode.Pan);
+                }
+                System.Windows.Forms.MessageBox.Show(ex.Message, BelnoVio.lang.AppStrings.trainableOCRApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Error);
             }
         }
 
@@ -518,8 +530,7 @@ namespace TrainableOCR
                     string[] field = curLin.Split(' ');
                     // Each record must have exactly six space-separated fields. A malformed line
                     // throws and stops the read, and boxes added before it remain. The mouse-up
-                    // caller swallows this exception, so its cleanup of the temporary files is
-                    // skipped.
+                    // caller reports the error and removes the temporary files.
                     if (field.Length != 6)
                     {
                         throw new ApplicationException(String.Format("Invalid box file record at line {0}", record_num));
